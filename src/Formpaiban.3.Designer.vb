@@ -1,0 +1,4 @@
+Partial Class Formpaiban
+    Inherits System.Windows.Forms.Form
+
+End Class
