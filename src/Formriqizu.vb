@@ -1,0 +1,3 @@
+Public Class Formriqizu
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,2 @@
+Public Class Formsettings
+End Class

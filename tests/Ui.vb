@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Runs the program's forms on one UI thread as the program would, answers its message boxes
+' and hands each modal window that a test waits for to that test.
+Public Module Ui
+    Public Messages As New List(Of String)
+    Public Answer As DialogResult = DialogResult.Yes
+    Private pump As Control
+    Private waiting As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
+    Private seen As New List(Of Form)
+
+    Friend ReadOnly Property Forms As WindowsApplication1.My.MyProject.MyForms
+        Get
+            Return WindowsApplication1.My.MyProject.Forms
+        End Get
+    End Property
+
+    ' A fresh database from the shipped schema, the settings at their defaults and no open windows.
+    Public Sub Fresh()
+        Run(Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If f IsNot pump Then f.Dispose()
+                Next
+            End Sub)
+        Messages.Clear()
+        waiting.Clear()
+        Answer = DialogResult.Yes
+        WindowsApplication1.My.MySettings.Default.Reset()
+        Dim db = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.mdb")
+        File.Delete(db)
+        Using con As New SqliteConnection("Data Source=" & db)
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.sql"))
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        WindowsApplication1.conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db
+    End Sub
+
+    ' The rows of a query on the program's database, for the tests to look at.
+    Public Function Query(ByVal sql As String) As DataTable
+        Dim t As New DataTable
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.mdb"))
+            con.Open()
+            Using da As New SqliteDataAdapter(sql, con)
+                da.Fill(t)
+            End Using
+        End Using
+        Return t
+    End Function
+
+    ' Runs the action on the UI thread and waits for it.
+    Public Sub Run(ByVal action As Action)
+        If pump Is Nothing Then
+            Dim ready As New ManualResetEvent(False)
+            Dim t As New Thread(Sub()
+                                    pump = New Form With {.ShowInTaskbar = False}
+                                    Dim h = pump.Handle
+                                    Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+                                    AddHandler timer.Tick, AddressOf Tick
+                                    timer.Start()
+                                    ready.Set()
+                                    Application.Run()
+                                End Sub)
+            t.SetApartmentState(ApartmentState.STA)
+            t.IsBackground = True
+            t.Start()
+            ready.WaitOne()
+        End If
+        Dim failure As Exception = Nothing
+        pump.Invoke(Sub()
+                        Try
+                            action()
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
+                    End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ' The next modal window of that name goes to the handler, which should close it.
+    Public Sub WhenShown(ByVal name As String, ByVal handler As Action(Of Form))
+        waiting.Enqueue(New KeyValuePair(Of String, Action(Of Form))(name, handler))
+    End Sub
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f Is pump OrElse Not f.Visible OrElse seen.Contains(f) Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                seen.Add(f)
+                Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Messages.Add(CStr(text.GetValue(f)))
+                Dim buttons = f.Controls.OfType(Of Button)().ToList()
+                Dim pick = buttons.FirstOrDefault(Function(b) b.DialogResult = Answer)
+                If pick Is Nothing Then pick = buttons.First()
+                pick.PerformClick()
+            ElseIf waiting.Count > 0 AndAlso f.Modal AndAlso f.Name = waiting.Peek().Key Then
+                seen.Add(f)
+                waiting.Dequeue().Value.Invoke(f)
+            End If
+        Next
+    End Sub
+End Module
