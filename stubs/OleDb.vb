@@ -608,9 +608,7 @@ Namespace Global.System.Data.OleDb
         End Function
         Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
             Dim inner As SqliteConnection = OpenInner()
-            Dim affected As Integer = -1
-            Dim r As SqliteDataReader = JetSql.ExecuteReader(inner, _conn, _text, _params, affected)
-            Return New OleDbDataReader(r, If((behavior And CommandBehavior.CloseConnection) <> 0, _conn, Nothing), affected)
+            Return JetSql.ExecuteReader(inner, _conn, _text, _params, If((behavior And CommandBehavior.CloseConnection) <> 0, _conn, Nothing))
         End Function
 
         Public Function Clone() As Object Implements ICloneable.Clone
@@ -635,12 +633,12 @@ Namespace Global.System.Data.OleDb
         Private _closed As Boolean
 
         ''' <summary>r is Nothing for a statement that returned no rows (it has already run).</summary>
-        Friend Sub New(r As SqliteDataReader, closeConn As OleDbConnection, affected As Integer)
+        Friend Sub New(r As SqliteDataReader, closeConn As OleDbConnection, affected As Integer, Optional starTables As String() = Nothing)
             _r = r : _closeConn = closeConn : _affected = affected
-            LoadMeta()
+            LoadMeta(starTables)
         End Sub
 
-        Private Sub LoadMeta()
+        Private Sub LoadMeta(starTables As String())
             Dim n As Integer = If(_r Is Nothing, 0, _r.FieldCount)
             _names = New String(n - 1) {}
             _types = New Type(n - 1) {}
@@ -658,7 +656,7 @@ Namespace Global.System.Data.OleDb
                 If t Is GetType(Single) OrElse t Is GetType(Decimal) Then t = GetType(Double)
                 _types(i) = t
             Next
-            If dup Then JetSql.QualifyDuplicateNames(_r, _names)
+            If dup Then JetSql.QualifyDuplicateNames(_r, _names, starTables)
         End Sub
 
         Public Overrides ReadOnly Property Depth As Integer

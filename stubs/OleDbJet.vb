@@ -4,6 +4,7 @@
 Option Strict On
 Imports System.Data.Common
 Imports System.Globalization
+Imports System.Linq
 Imports System.Text
 Imports Mono.Data.Sqlite
 
@@ -53,6 +54,7 @@ Namespace Global.System.Data.OleDb
         Public Nodes As List(Of SqlNode) ' kind 1: the parsed statement
         Public ParamCount As Integer
         Public IsQuery As Boolean
+        Public StarTables As String()    ' select * from t1, t2, ...: the tables, for Jet's column names
         Public XlsPath As String
         Public XlsSheet As String
     End Class
@@ -142,36 +144,45 @@ Namespace Global.System.Data.OleDb
             End Try
         End Function
 
-        ''' <summary>A reader; for statements that return no rows, Nothing after running them
-        ''' (records affected then come back through the out argument).</summary>
-        Friend Shared Function ExecuteReader(inner As SqliteConnection, conn As OleDbConnection, text As String, params As OleDbParameterCollection, ByRef affected As Integer) As SqliteDataReader
+        ''' <summary>A statement that returns no rows runs at once and gives an empty reader.</summary>
+        Friend Shared Function ExecuteReader(inner As SqliteConnection, conn As OleDbConnection, text As String, params As OleDbParameterCollection, closeConn As OleDbConnection) As OleDbDataReader
             Dim plan As JetPlan = GetPlan(text)
-            If plan.Kind <> 0 OrElse Not plan.IsQuery Then
-                affected = ExecuteNonQuery(inner, conn, text, params)
-                Return Nothing
-            End If
+            If plan.Kind <> 0 OrElse Not plan.IsQuery Then Return New OleDbDataReader(Nothing, closeConn, ExecuteNonQuery(inner, conn, text, params))
             Try
                 Dim cmd As SqliteCommand = MakeCmd(inner, plan.Sql, params, plan.ParamCount)
-                Return cmd.ExecuteReader()
+                Dim r As SqliteDataReader = cmd.ExecuteReader()
+                Dim star As String() = Nothing
+                If plan.StarTables IsNot Nothing Then
+                    Dim counts As New List(Of String)
+                    For Each t As String In plan.StarTables
+                        For Each c As String() In TableInfo(inner, t)
+                            counts.Add(t)
+                        Next
+                    Next
+                    If counts.Count = r.FieldCount Then star = counts.ToArray()
+                End If
+                Return New OleDbDataReader(r, closeConn, -1, star)
             Catch ex As SqliteException
                 Throw New OleDbException(ex.Message, ex)
             End Try
         End Function
 
         ''' <summary>Jet names a column that two tables of a select share "table.column".</summary>
-        Friend Shared Sub QualifyDuplicateNames(r As SqliteDataReader, names As String())
+        Friend Shared Sub QualifyDuplicateNames(r As SqliteDataReader, names As String(), starTables As String())
             Dim count As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
             For Each n As String In names
                 count(n) = If(count.ContainsKey(n), count(n), 0) + 1
             Next
             Dim schema As DataTable = Nothing
-            Try
-                schema = r.GetSchemaTable()
-            Catch
-            End Try
+            If starTables Is Nothing Then
+                Try
+                    schema = r.GetSchemaTable()
+                Catch
+                End Try
+            End If
             For i As Integer = 0 To names.Length - 1
                 If count(names(i)) < 2 Then Continue For
-                Dim tbl As String = ""
+                Dim tbl As String = If(starTables IsNot Nothing, starTables(i), "")
                 If schema IsNot Nothing AndAlso i < schema.Rows.Count AndAlso schema.Columns.Contains("BaseTableName") Then tbl = Convert.ToString(schema.Rows(i)("BaseTableName"))
                 If tbl <> "" Then names(i) = tbl & "." & names(i)
             Next
@@ -377,6 +388,12 @@ Namespace Global.System.Data.OleDb
             ElseIf first.IsWord("drop", "create") Then
                 plan.Sql = Emit(nodes)
                 Return plan
+            End If
+            If first.IsWord("select") AndAlso nodes.Count > 3 AndAlso nodes(1).IsOp("*") AndAlso nodes(2).IsWord("from") Then
+                Dim items As List(Of List(Of SqlNode)) = SplitTop(nodes, 3, FindWordAfter(nodes, 3, "where", "group", "order", "having"))
+                If items.TrueForAll(Function(it) it.Count = 1 AndAlso (it(0).Kind = NK.Word OrElse it(0).Kind = NK.Quoted)) Then
+                    plan.StarTables = items.Select(Function(it) Unquote(it(0).Text)).ToArray()
+                End If
             End If
             plan.Sql = Emit(Xf(nodes))
             Return plan

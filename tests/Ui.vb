@@ -19,6 +19,14 @@ Public Module Ui
         End Get
     End Property
 
+    ' The program keeps its database beside the running executable, which under the test host is
+    ' the host's own folder; the typed adapters are pointed at the same file.
+    Public ReadOnly Property Database As String
+        Get
+            Return Path.Combine(Application.StartupPath, "paiban.mdb")
+        End Get
+    End Property
+
     ' A fresh database from the shipped schema, the settings at their defaults and no open windows.
     Public Sub Fresh()
         Run(Sub()
@@ -30,8 +38,10 @@ Public Module Ui
         waiting.Clear()
         Answer = DialogResult.Yes
         WindowsApplication1.My.MySettings.Default.Reset()
-        Dim db = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.mdb")
+        Dim db = Database
         File.Delete(db)
+        AppDomain.CurrentDomain.SetData("DataDirectory", Application.StartupPath)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "排班软件.exe"), Path.Combine(Application.StartupPath, "排班软件.exe"), True)
         Using con As New SqliteConnection("Data Source=" & db)
             con.Open()
             Using cmd = con.CreateCommand()
@@ -45,7 +55,7 @@ Public Module Ui
     ' The rows of a query on the program's database, for the tests to look at.
     Public Function Query(ByVal sql As String) As DataTable
         Dim t As New DataTable
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.mdb"))
+        Using con As New SqliteConnection("Data Source=" & Database)
             con.Open()
             Using da As New SqliteDataAdapter(sql, con)
                 da.Fill(t)
