@@ -38,6 +38,9 @@ Public Module Ui
         waiting.Clear()
         Answer = DialogResult.Yes
         WindowsApplication1.My.MySettings.Default.Reset()
+        For Each marker In {"paibanpai", "paibansor", "paibancis"}
+            File.Delete(Environment.SystemDirectory & "\" & marker & ".dll")
+        Next
         Dim db = Database
         File.Delete(db)
         AppDomain.CurrentDomain.SetData("DataDirectory", Application.StartupPath)
