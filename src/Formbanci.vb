@@ -1060,8 +1060,8 @@ Public Class Formbanci
     ''' An overlay left visible would sit over a cell that no longer exists.
     ''' </summary>
     Private Sub DataGridView1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
-        DataGridView1.Controls.Item("DateTimePicker1").Visible = False
-        DataGridView1.Controls.Item("combobox1").Visible = False
+        DateTimePicker1.Visible = False
+        ComboBox1.Visible = False
     End Sub
 
     ''' <summary>
@@ -1070,8 +1070,8 @@ Public Class Formbanci
     ''' </summary>
     Private Sub DataGridView1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles DataGridView1.Scroll
         DataGridView1_CellLeave("", e_temp)
-        DataGridView1.Controls.Item("DateTimePicker1").Visible = False
-        DataGridView1.Controls.Item("combobox1").Visible = False
+        DateTimePicker1.Visible = False
+        ComboBox1.Visible = False
 
     End Sub
 

@@ -168,7 +168,6 @@ Partial Class Formbancizu
         '
         Me.bs.DataMember = "banci"
         Me.bs.DataSource = Me.PaibanDataSet
-        Me.bs.Sort = "idid,qishishijian"
         '
         'BanciTableAdapter
         '

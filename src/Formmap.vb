@@ -227,6 +227,8 @@ Public Class Formmap
         Dim obj As Object = ""
 
         ' The overlay does not move with scrolled cells, so it is hidden and its value committed.
+        ' Mono also raises Scroll while InitializeComponent sizes the grid, before there is an overlay.
+        If Not Visible Then Exit Sub
         DataGridView1_CellLeave(obj, Module1.e_temp)
     End Sub
 
