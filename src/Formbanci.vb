@@ -665,7 +665,8 @@ Public Class Formbanci
         DataGridView1.Controls.Item("DateTimePicker1").Visible = False
         DataGridView1.Controls.Item("combobox1").Visible = False
         Dim dr As DataRowView
-        BanciBindingSource.AddNew()
+        ' Under Mono a row from AddNew() reaches the grid twice, leaving an empty row; Rows.Add once.
+        PaibanDataSet.banci.Rows.Add(PaibanDataSet.banci.NewRow())
         BanciBindingSource.MoveLast()
         dr = BanciBindingSource.Current
         dr.Row.Item("bancijibie") = 100

@@ -255,7 +255,9 @@ Partial Public Class Formbancizu
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
-        zubs.AddNew()
+        ' Under Mono a row from AddNew() reaches the grid twice, leaving an empty row; Rows.Add once.
+        PaibanDataSet.bancizu.Rows.Add(PaibanDataSet.bancizu.NewRow())
+        zubs.MoveLast()
         ' Moving stays off until the next save, so swaps only involve groups that have been
         ' written.
         Button5.Enabled = False

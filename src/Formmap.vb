@@ -35,7 +35,8 @@ Public Class Formmap
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        bsmap.AddNew()
+        ' Under Mono a row from AddNew() reaches the grid twice, leaving an empty row; Rows.Add once.
+        PaibanDataSet.bancimap.Rows.Add(PaibanDataSet.bancimap.NewRow())
         bsmap.MoveLast()
         Dim dv As DataRowView = bsmap.Current
         dv.Row("yiju2") = True
