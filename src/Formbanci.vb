@@ -697,10 +697,10 @@ Public Class Formbanci
         End If
         Dim rw As DataGridViewRow
 
-        ' Removing grid rows deletes the bound banci rows. They reach the database only on save or
-        ' close.
+        ' Deleting the bound banci rows removes them from the grid. They reach the database only on
+        ' save or close.
         For Each rw In DataGridView1.SelectedRows
-            DataGridView1.Rows.Remove(rw)
+            CType(rw.DataBoundItem, DataRowView).Delete()
         Next
     End Sub
 

@@ -276,9 +276,9 @@ Partial Public Class Formbancizu
         Dim dgvr As DataGridViewRow
 
         For Each dgvr In Me.DataGridView1.SelectedRows
-            ' The grid is bound to zubs, so removing a grid row removes the group row, which is
-            ' written to the database only on save.
-            DataGridView1.Rows.Remove(dgvr)
+            ' Deleting the group row bound to the grid row removes both; the database changes
+            ' only on save.
+            CType(dgvr.DataBoundItem, DataRowView).Delete()
         Next
     End Sub
 
