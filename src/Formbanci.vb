@@ -784,7 +784,7 @@ Public Class Formbanci
         End If
 
         ' The rows trade contents field by field, and idid is deliberately not copied. Index 25 is
-        ' never used. A column added to banci must also be added to all four copy blocks here and
+        ' jiange. A column added to banci must also be added to all four copy blocks here and
         ' in Button6_Click, or it will stay put while the rest of the row moves.
         Dim a(25) As Object
         Dim b(25) As Object
@@ -817,6 +817,7 @@ Public Class Formbanci
         a(22) = dr.Row.Item("xinshui")
         a(23) = dr.Row.Item("abmin")
         a(24) = dr.Row.Item("abmax")
+        a(25) = dr.Row.Item("jiange")
 
         ' Slot 0 holds the idid of the row the user selected, and slot 1 holds its neighbour's.
         ' ididsw swaps them back on save or close.
@@ -852,6 +853,7 @@ Public Class Formbanci
         b(22) = dr.Row.Item("xinshui")
         b(23) = dr.Row.Item("abmin")
         b(24) = dr.Row.Item("abmax")
+        b(25) = dr.Row.Item("jiange")
         ididmap(ididmapindex, 1) = dr.Row.Item("idid")
 
 
@@ -880,6 +882,7 @@ Public Class Formbanci
         dr.Row.Item("xinshui") = a(22)
         dr.Row.Item("abmin") = a(23)
         dr.Row.Item("abmax") = a(24)
+        dr.Row.Item("jiange") = a(25)
         BanciBindingSource.MoveNext()
         dr = BanciBindingSource.Current
 
@@ -908,6 +911,7 @@ Public Class Formbanci
         dr.Row.Item("xinshui") = b(22)
         dr.Row.Item("abmin") = b(23)
         dr.Row.Item("abmax") = b(24)
+        dr.Row.Item("jiange") = b(25)
         ' Puts the selection back on the row that now holds the moved shift. Pressing the button
         ' again then keeps moving that same shift.
         BanciBindingSource.MovePrevious()
@@ -964,6 +968,7 @@ Public Class Formbanci
         a(22) = dr.Row.Item("xinshui")
         a(23) = dr.Row.Item("abmin")
         a(24) = dr.Row.Item("abmax")
+        a(25) = dr.Row.Item("jiange")
 
         ididmapindex = ididmapindex + 1
         ididmap(ididmapindex, 0) = dr.Row.Item("idid")
@@ -997,6 +1002,7 @@ Public Class Formbanci
         b(22) = dr.Row.Item("xinshui")
         b(23) = dr.Row.Item("abmin")
         b(24) = dr.Row.Item("abmax")
+        b(25) = dr.Row.Item("jiange")
         ididmap(ididmapindex, 1) = dr.Row.Item("idid")
         dr.Row.Item("name") = a(0)
         dr.Row.Item("ciri") = a(1)
@@ -1023,6 +1029,7 @@ Public Class Formbanci
         dr.Row.Item("xinshui") = a(22)
         dr.Row.Item("abmin") = a(23)
         dr.Row.Item("abmax") = a(24)
+        dr.Row.Item("jiange") = a(25)
         BanciBindingSource.MovePrevious()
         dr = BanciBindingSource.Current
 
@@ -1051,6 +1058,7 @@ Public Class Formbanci
         dr.Row.Item("xinshui") = b(22)
         dr.Row.Item("abmin") = b(23)
         dr.Row.Item("abmax") = b(24)
+        dr.Row.Item("jiange") = b(25)
 
         BanciBindingSource.MoveNext()
         BanciBindingSource.EndEdit()
