@@ -565,11 +565,11 @@ Public Class Formbanci
                 dr2.Row.Item("tbzd") = "没有限定"
                 bsmap.MoveNext()
             Next
-            ' Close runs FormClosing, which saves and calls ididsw, before the mapping dialog
-            ' opens.
+            ' Close runs FormClosing, which saves and calls ididsw, before the mapping screen
+            ' opens (modeless, as in Button4_Click).
             If MsgBox("班次设置中启用了班次映射，您是否检查班次映射定义？", MsgBoxStyle.YesNo, "排班软件") = MsgBoxResult.Yes Then
                 Me.Close()
-                Formmap.ShowDialog()
+                Formmap.Show()
             End If
 
         End If
@@ -713,11 +713,12 @@ Public Class Formbanci
     End Sub
 
     ''' <summary>
-    ''' Close runs the FormClosing save before the mapping dialog opens.
+    ''' Close runs the FormClosing save before the mapping screen opens. It opens modeless: under
+    ''' Mono, disposing this modal form in FormClosed ends the next dialog's loop at once.
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Me.Close()
-        Formmap.ShowDialog()
+        Formmap.Show()
     End Sub
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
