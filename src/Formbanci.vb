@@ -1206,6 +1206,18 @@ Public Class Formbanci
     End Sub
 
     ''' <summary>
+    ''' Mono's grids raise no CellParsing, and for text the column cannot take they raise DataError
+    ''' before CellValidating, leaving the cell in edit: the text goes to those checks here, and the
+    ''' value they give is put into the cell's editor.
+    ''' </summary>
+    Private Sub DataGridView_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError, DataGridView2.DataError
+        Dim g As DataGridView = sender
+        Dim p As New DataGridViewCellParsingEventArgs(e.RowIndex, e.ColumnIndex, g.CurrentCell.EditedFormattedValue, g.CurrentCell.ValueType, g.CurrentCell.InheritedStyle)
+        If g Is DataGridView1 Then DataGridView1_CellParsing(g, p) Else DataGridView2_CellParsing(g, p)
+        If p.ParsingApplied Then g.EditingControl.Text = p.Value.ToString() Else If g Is DataGridView2 Then MsgBox("该处必须为数字！")
+    End Sub
+
+    ''' <summary>
     ''' A non-numeric entry in columns 6 to 8 keeps the cursor in the cell until it is corrected.
     ''' </summary>
     Private Sub DataGridView2_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DataGridView2.CellValidating
