@@ -1,0 +1,186 @@
+Imports Mono.Data.Sqlite
+
+' 班次设置, 班次映射 and 班次组, opened as Form1 opens them.
+Public Class ShiftsTests
+
+    Private Sub Sql(ByVal ParamArray statements() As String)
+        Using con As New SqliteConnection("Data Source=" & Ui.Database)
+            con.Open()
+            For Each s In statements
+                Using cmd = con.CreateCommand()
+                    cmd.CommandText = s
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    Private Function Rows(ByVal sql As String) As String()
+        Return Ui.Query(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
+
+    ' Mono's timers do not tick again inside their own handler, so Ui could not answer the message
+    ' boxes a WhenShown handler raises: the screen is driven from a timer of its own, then closed.
+    Private Function Later(ByVal drive As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dim t As New Timer With {.Interval = 1}
+                   AddHandler t.Tick, Sub()
+                                          t.Stop()
+                                          Try
+                                              drive(f)
+                                          Catch ex As Exception
+                                              failure = ex
+                                          End Try
+                                          If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                      End Sub
+                   t.Start()
+               End Sub
+    End Function
+    Private failure As Exception
+
+    ' Opens 班次设置 or 班次组 from Form1's menu and drives it.
+    Private Sub Open(ByVal screen As String, ByVal drive As Action(Of Form))
+        failure = Nothing
+        Ui.WhenShown(screen, Later(drive))
+        Ui.Run(Sub()
+                   Ui.Forms.Form1.Show()
+                   If screen = "Formbanci" Then Ui.Forms.Form1.FormbanciToolStripMenuItem.PerformClick() Else Ui.Forms.Form1.FormbancizuToolStripMenuItem.PerformClick()
+               End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+    End Sub
+
+    ' Types into a grid cell as a user would, through the cell's editor.
+    Private Sub Type(ByVal g As DataGridView, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
+        g.CurrentCell = g(col, row)
+        g.BeginEdit(True)
+        g.EditingControl.Text = text
+        g.EndEdit()
+    End Sub
+
+    ' Presses a key in the grid with these cells of one row selected.
+    Private Sub Press(ByVal g As DataGridView, ByVal key As Keys, ByVal row As Integer, ByVal ParamArray cols() As Integer)
+        g.ClearSelection()
+        For Each c In cols
+            g(c, row).Selected = True
+        Next
+        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(key)})
+    End Sub
+
+    ' Adds a shift with 班次名称 and 人数 typed and the times set through the time picker.
+    Private Sub AddShift(ByVal b As Formbanci, ByVal name As String, ByVal start As String, ByVal finish As String)
+        b.Button2.PerformClick()
+        Dim g = b.DataGridView1, r = g.Rows.Count - 1
+        Type(g, r, 0, name)
+        g.CurrentCell = g(1, r)
+        b.DateTimePicker1.Value = CDate("2009-1-1 " & start)
+        g.CurrentCell = g(3, r)
+        b.DateTimePicker1.Value = CDate("2009-1-1 " & finish)
+        Type(g, r, 5, "2")
+    End Sub
+
+    <Fact>
+    Public Sub ShiftsAreAddedAndSavedWithTheirTimes()
+        Ui.Fresh()
+        Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f
+                              AddShift(b, "Day", "08:00", "16:30")
+                              AddShift(b, "Night", "22:00", "06:00")
+                              b.Button1.PerformClick()
+                          End Sub)
+        Assert.Equal({"Day|08:00|16:30|False|2", "Night|22:00|06:00|True|2"}, Rows("select name, qishishijian, zhongzhishijian, ciri, renshu from banci"))
+        Assert.Equal({"您的目前班次起始时间大于结束时间，系统认定结束时间为第二天，因此自动勾选跨日。"}, Ui.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MovedShiftKeepsItsOwnValuesAndItsMark()
+        Ui.Fresh()
+        Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, houju, jiange) values ('A', '08:00', '16:00', 1, 0, 0), ('B', '22:00', '06:00', 3, 12, 1)",
+            "insert into bancizu (bancizumingcheng, baohanbanci) values ('G', '@@2@@')")
+        Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f
+                              b.DataGridView1.CurrentCell = b.DataGridView1(0, 1)
+                              b.Button7.PerformClick()
+                          End Sub)
+        Assert.Equal({"1|B|22:00|06:00|3|12|True", "2|A|08:00|16:00|1|0|False"}, Rows("select idid, name, qishishijian, zhongzhishijian, renshu, houju, jiange from banci"))
+        Assert.Equal({"@@1@@"}, Rows("select baohanbanci from bancizu"))
+    End Sub
+
+    <Fact>
+    Public Sub SelectedShiftsAreDeleted()
+        Ui.Fresh()
+        Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu) values ('A', '08:00', '16:00', 1), ('B', '16:00', '23:00', 1), ('C', '23:00', '08:00', 1)")
+        Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f
+                              b.DataGridView1.Rows(0).Selected = True
+                              b.DataGridView1.Rows(2).Selected = True
+                              b.Button3.PerformClick()
+                          End Sub)
+        Assert.Equal({"B"}, Rows("select name from banci"))
+        Assert.Equal({"B"}, Rows("select name from bancimap"))
+        Assert.Equal({"确定删除选定班次吗？"}, Ui.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MappingOnAssignsAReportShiftToEachShift()
+        Ui.Fresh()
+        Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu) values ('A', '08:00', '16:00', 1), ('B', '16:00', '23:00', 1)")
+        Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f
+                              b.TabControl1.SelectedTab = b.TabPage3
+                              b.CheckBox1.Checked = True
+                              b.Button4.PerformClick()
+                          End Sub)
+        Ui.Run(Sub()
+                   Dim m = Ui.Forms.Formmap
+                   m.Button1.PerformClick()
+                   Type(m.DataGridView2, 0, 1, "Day")
+                   For r = 0 To 1
+                       m.DataGridView1.CurrentCell = m.DataGridView1(1, r)
+                       m.ComboBox1.SelectedItem = "Day"
+                   Next
+                   m.DataGridView1.CurrentCell = m.DataGridView1(0, 0)
+                   m.Button3.PerformClick()
+                   Assert.True(m.IsDisposed)
+               End Sub)
+        Assert.Equal("是", WindowsApplication1.My.MySettings.Default.yingshe)
+        Assert.Equal({"是"}, Rows("select yingshe from setting1"))
+        Assert.Equal({"Day|True"}, Rows("select name, yiju2 from bancimap"))
+        Assert.Equal({"A|Day", "B|Day"}, Rows("select name, bancimapname from banci"))
+    End Sub
+
+    <Fact>
+    Public Sub TickedShiftsAreSavedAsGroupMembers()
+        Ui.Fresh()
+        Sql("insert into banci (name) values ('A'), ('B'), ('C')",
+            "insert into bancizu (bancizumingcheng, baohanbanci) values ('X', '@@'), ('Y', '@@')")
+        Open("Formbancizu", Sub(f)
+                                Dim z As Formbancizu = f, g = z.DataGridView1
+                                g.Rows(0).Selected = True
+                                g.Rows(1).Selected = True
+                                z.Button3.PerformClick()
+                                z.Button2.PerformClick()
+                                Type(g, 0, 1, "G")
+                                Press(g, Keys.Menu, 0, 2, 4)
+                                z.Button1.PerformClick()
+                            End Sub)
+        Assert.Equal({"G|@@1@@3@@"}, Rows("select bancizumingcheng, baohanbanci from bancizu"))
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefusesBlankCellsAndRepeatedNamesAndRenshuTakesOnlyWholeNumbers()
+        Ui.Fresh()
+        Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f, g = b.DataGridView1
+                              AddShift(b, "A", "08:00", "16:00")
+                              AddShift(b, "A", "16:00", "23:00")
+                              b.Button1.PerformClick()
+                              Type(g, 1, 0, " ")
+                              b.Button1.PerformClick()
+                              Type(g, 0, 5, "2x")
+                              g.EndEdit()
+                              Assert.Equal(1, g(5, 0).Value)
+                          End Sub)
+        Assert.Empty(Rows("select name from banci"))
+        Assert.Equal({"班次名中有重复项，请检查！", "部分内容没有填全，请检查！", "此处必须为整数数字！"}, Ui.Messages.ToArray())
+    End Sub
+End Class
