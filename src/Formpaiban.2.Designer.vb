@@ -525,7 +525,6 @@ Partial Class Formpaiban
         '
         Me.bsriqi.DataMember = "riqileixing"
         Me.bsriqi.DataSource = Me.PaibanDataSet
-        Me.bsriqi.Sort = "idid"
         '
         'RiqileixingTableAdapter
         '
@@ -544,7 +543,6 @@ Partial Class Formpaiban
         '
         Me.bsbanci.DataMember = "banci"
         Me.bsbanci.DataSource = Me.PaibanDataSet
-        Me.bsbanci.Sort = "kaishimiaoxu desc,qishishijian,idid"
         '
         'BanciTableAdapter
         '
@@ -819,6 +817,9 @@ Partial Class Formpaiban
         CType(Me.bsriqi, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsriqizu, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsbanci, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Mono sorts a BindingSource only once EndInit has bound it to its table.
+        Me.bsriqi.Sort = "idid"
+        Me.bsbanci.Sort = "kaishimiaoxu desc,qishishijian,idid"
         CType(Me.bsbancizu, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsrule, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bstiaojian, System.ComponentModel.ISupportInitialize).EndInit()
