@@ -284,8 +284,8 @@ Public Class Formbanshu
                 If sf2.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                 If My.Computer.FileSystem.FileExists(sf2.FileName) Then
                     ' SELECT INTO an Excel target fails if the sheet already exists, so the old
-                    ' file is sent to the Recycle Bin first.
-                    My.Computer.FileSystem.DeleteFile(sf2.FileName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                    ' file is deleted first.
+                    My.Computer.FileSystem.DeleteFile(sf2.FileName)
                 End If
 
                 Dim strcol As String = ""
@@ -334,7 +334,7 @@ Public Class Formbanshu
                 cmd2.CommandType = CommandType.Text
                 If sf2.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                 If My.Computer.FileSystem.FileExists(sf2.FileName) Then
-                    My.Computer.FileSystem.DeleteFile(sf2.FileName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                    My.Computer.FileSystem.DeleteFile(sf2.FileName)
                 End If
 
                 Dim strcol As String = ""

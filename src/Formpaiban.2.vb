@@ -568,14 +568,14 @@ Partial Public Class Formpaiban
         ' CompactDatabase fails if the target file exists, so any leftover temp.mdb is removed
         ' first.
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb")
         End If
 
         ' Jet still counts dropped columns toward a table's column limit until the file is
         ' compacted. Compacting here, before the new columns are added, frees those slots. con
         ' must be closed at this point, which every step above ensures.
         myje.CompactDatabase(con.ConnectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb")
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath & "\temp.mdb", Application.StartupPath & "\paiban.mdb")
 
 
@@ -731,13 +731,13 @@ Partial Public Class Formpaiban
         con.Close()
 
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb")
         End If
 
         ' This second compaction frees the columns dropped from lxbs, lxts and lxbsmap before
         ' their new columns are added.
         myje.CompactDatabase(con.ConnectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb")
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath & "\temp.mdb", Application.StartupPath & "\paiban.mdb")
 
 

@@ -118,7 +118,7 @@ Partial Public Class Formpaiban
         cmd.ExecuteNonQuery()
         con.Close()
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\temp.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\temp.mdb")
         End If
 
         ' CompactDatabase writes a new file and fails if the target already exists, so temp.mdb is
@@ -129,7 +129,7 @@ Partial Public Class Formpaiban
 
         ' The compacted copy replaces StartupPath\paiban.mdb, so con must point at that same file.
         ' Otherwise a different database would overwrite it.
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\paiban.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath + "\temp.mdb", Application.StartupPath + "\paiban.mdb")
         '添加 列 ＝ banci
 

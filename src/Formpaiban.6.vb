@@ -111,10 +111,10 @@ Partial Public Class Formpaiban
         cmod.ExecuteNonQuery()
         con.Close()
 
-        ' CompactDatabase fails if the target file already exists, so any leftover temp.mdb goes
-        ' to the recycle bin first.
+        ' CompactDatabase fails if the target file already exists, so any leftover temp.mdb is
+        ' deleted first.
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb")
         End If
         ' Compaction needs the connection closed, which it is at this point. Jet keeps counting
         ' dropped columns toward its per-table field limit until the file is compacted, so
@@ -122,7 +122,7 @@ Partial Public Class Formpaiban
         JRO.CompactDatabase(con.ConnectionString, ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb"))
         ' The compacted copy replaces paiban.mdb under the same name, so later opens of the
         ' connection see the compacted file.
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath & "\temp.mdb", Application.StartupPath & "\paiban.mdb")
 
 
