@@ -269,11 +269,11 @@ Partial Public Class Formpaiban
         comtemp.ExecuteNonQuery()
         con.Close()
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\temp.mdb") = True Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\temp.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\temp.mdb")
         End If
         ' 用JRO的Compact重新整理
         jetEngine.CompactDatabase(con.ConnectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Application.StartupPath + "\temp.mdb")
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\paiban.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath + "\temp.mdb", Application.StartupPath + "\paiban.mdb")
         comtemp.Connection = con
         comtemp.CommandType = CommandType.Text
@@ -302,7 +302,7 @@ Partial Public Class Formpaiban
         For i = 1 To bsriqi.Count
             drv2 = bsriqi.Current()
             bsriqitemp.AddNew()
-            ' AddNew leaves the new row current, so it is read without moving.
+            bsriqitemp.MoveLast()
             drv = bsriqitemp.Current()
             If My.Settings.riqigeshi = "日期和星期" Then
                 drv.Row("riqi") = Format(drv2.Row("riqi"), "yyyy-MM-dd dddd")

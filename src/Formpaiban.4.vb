@@ -59,14 +59,14 @@ Partial Public Class Formpaiban
         cmd3.ExecuteNonQuery()
         con.Close()
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb")
         End If
         ' CompactDatabase fails if the target file already exists, so temp.mdb is deleted first.
         ' Compacting reclaims the space of the dropped columns, and the compacted copy then
         ' replaces paiban.mdb in the startup folder, so con must point at that file and be closed
         ' here.
         engine.CompactDatabase(con.ConnectionString, "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & Application.StartupPath & "\temp.mdb")
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath & "\temp.mdb", Application.StartupPath & "\paiban.mdb")
 
         cmd3.Connection = con
@@ -102,6 +102,7 @@ Partial Public Class Formpaiban
         For i2 = 1 To bsrenyuan.Count
             sdr_temp = bsrenyuan.Current
             bs.AddNew()
+            bs.MoveLast()
             sdr = bs.Current
             ' The riqi column holds the person's name in this table, and the grid header below
             ' labels it as staff.
@@ -243,7 +244,7 @@ Partial Public Class Formpaiban
         ' The old file is removed so that SELECT INTO creates a new workbook rather than meeting
         ' an existing Sheet1.
         If My.Computer.FileSystem.FileExists(sf2.FileName) Then
-            My.Computer.FileSystem.DeleteFile(sf2.FileName, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(sf2.FileName)
         End If
         If RadioButton1.Checked Then
             bsmap.MoveFirst()
