@@ -278,10 +278,10 @@ Partial Public Class Formpaiban
                         ' with no separator.
                         bancirow.Row.Item("coltemp" & renyuanrow.Row.Item("idid")) = bancirow.Row.Item("coltemp" & renyuanrow.Row.Item("idid")) _
                                 & banci.Trim
-                        ' Counts per person and map entry, and per person and shift, indexed by
-                        ' the current binding positions.
+                        ' Counts per person and map entry, and per person and shift; the shift is
+                        ' indexed in idid order, the order Formbanshu reads the counts in.
                         bs_map(bsrenyuan.Position, bsmap.Position) += 1
-                        Module1.bs_banci(bsrenyuan.Position, bsbanci.Position) += 1
+                        Module1.bs_banci(bsrenyuan.Position, PaibanDataSet.banci.Rows.IndexOf(bancirow2.Row)) += 1
                         renyuanrow.Row.Item("worktime") = renyuanrow.Row.Item("worktime") + banciworktime(bsbanci.Position)
                         renyuanrow.Row.Item("zhibancishu") = renyuanrow.Row.Item("zhibancishu") + 1
 

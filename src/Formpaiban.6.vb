@@ -28,7 +28,8 @@ Partial Public Class Formpaiban
         Dim temp As String = ""
         Dim temp1 As TimeSpan
         Dim worktime As Single
-        ' Per-person counters, indexed by bsrenyuan position against bsbanci and bsmap positions.
+        ' Per-person counters, indexed by bsrenyuan position against the shift's idid order and
+        ' bsmap position.
         ' They are sized fresh on every run because both lists can change length between runs.
         ReDim bs_banci(bsrenyuan.Count - 1, bsbanci.Count - 1)
         ReDim bs_map(bsrenyuan.Count - 1, bsmap.Count - 1)
@@ -277,7 +278,7 @@ Partial Public Class Formpaiban
                         ' first date (i = 1) goes to column index 2.
                         dr_bs_rq_renyuan.Row(i + 1) = dr_bs_rq_renyuan.Row(i + 1) & " " & dr1.Row("name").ToString.Trim
                         bs_map(bsrenyuan.Position, bsmap.Position) = bs_map(bsrenyuan.Position, bsmap.Position) + 1
-                        bs_banci(bsrenyuan.Position, bsbanci.Position) = bs_banci(bsrenyuan.Position, bsbanci.Position) + 1
+                        bs_banci(bsrenyuan.Position, PaibanDataSet.banci.Rows.IndexOf(dr1.Row)) += 1
                         dr3.Row("worktime") = dr3.Row("worktime") + arr_obj(bsbanci.Position)
                         dr3.Row("zhibancishu") = dr3.Row("zhibancishu") + 1
                         dr3.Row("julixiangliang") = dr3.Row("julixiangliang") + dr1.Row("xinshui")
