@@ -202,6 +202,7 @@ Public Class Formbanshu
                 DataGridView1.Columns("col" & dr.Row("idid")).DataPropertyName = "col" & dr.Row("idid")
                 bsbanci.MoveNext()
             Next
+            DataGridView1.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
             str = "select jibenxinxi.name ,"
             If bsmap.Count = 0 Then Return
             bsmap.MoveFirst()
@@ -249,6 +250,7 @@ Public Class Formbanshu
                 DataGridView2.Columns("colmap" & dr.Row("idid")).DataPropertyName = "colmap" & dr.Row("idid")
                 bsmap.MoveNext()
             Next
+            DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
             RadioButton1.Checked = True
         End If
     End Sub

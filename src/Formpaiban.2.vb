@@ -1701,6 +1701,7 @@ Partial Public Class Formpaiban
 
 
         DataGridView1.Columns("休息").DataPropertyName = "休息"
+        DataGridView1.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
 
         If My.Settings.riqigeshi = "日期和星期" Then

@@ -374,6 +374,7 @@ Partial Public Class Formpaiban
             bsrenyuan.MoveNext()
             Application.DoEvents()
         Next
+        DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
         If My.Settings.riqigeshi = "日期和星期" Then
             DataGridView2.Columns.Item("riqi").DefaultCellStyle.Format = "yyyy-MM-dd dddd"
         Else

@@ -177,6 +177,7 @@ Partial Public Class Formpaiban
             bsriqi.MoveNext()
             Application.DoEvents()
         Next i2
+        DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
 
     End Sub

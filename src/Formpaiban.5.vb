@@ -362,6 +362,7 @@ Partial Public Class Formpaiban
         Next
         DataGridView1.Columns.Add("休息", "休息")
         DataGridView1.Columns("休息").DataPropertyName = "休息"
+        DataGridView1.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
         If My.Settings.riqigeshi = "日期和星期" Then
             DataGridView1.Columns("riqi").DefaultCellStyle.Format = "yyyy-MM-dd dddd"
@@ -392,6 +393,7 @@ Partial Public Class Formpaiban
             bsrenyuan.MoveNext()
             Application.DoEvents()
         Next
+        DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
         If My.Settings.riqigeshi = "日期和星期" Then
             DataGridView2.Columns("riqi").DefaultCellStyle.Format = "yyyy-MM-dd dddd"
