@@ -57,7 +57,6 @@ Partial Class Formworktime
         '
         Me.bs.DataMember = "jibenxinxi"
         Me.bs.DataSource = Me.PaibanDataSet
-        Me.bs.Sort = "idid"
         '
         'PaibanDataSet
         '
