@@ -92,32 +92,7 @@ Namespace Global.System.Data.OleDb
             If TypeOf v Is Decimal OrElse TypeOf v Is Single Then Return Convert.ToDouble(v, CultureInfo.InvariantCulture)
             If TypeOf v Is Char OrElse TypeOf v Is Guid Then Return v.ToString()
             If TypeOf v Is [Enum] Then Return Convert.ToInt64(v, CultureInfo.InvariantCulture)
-            If TypeOf v Is TimeSpan Then Return (DateTime.MinValue.AddYears(1899) + CType(v, TimeSpan)).ToString(DateFormat, CultureInfo.InvariantCulture)
             Return v
-        End Function
-
-        ''' <summary>Last resort when a stored value does not fit its column's declared type.</summary>
-        Friend Shared Function Coerce(v As Object, t As Type) As Object
-            If v Is Nothing OrElse TypeOf v Is DBNull Then Return DBNull.Value
-            Dim s As String = Convert.ToString(v, CultureInfo.InvariantCulture)
-            Try
-                If t Is GetType(DateTime) Then
-                    Dim d As DateTime
-                    If DateTime.TryParse(s, CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then Return d
-                    Dim x As Double
-                    If Double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, x) Then Return DateTime.FromOADate(x)
-                    Return DBNull.Value
-                End If
-                If t Is GetType(Boolean) Then Return s <> "" AndAlso s <> "0" AndAlso Not s.Equals("false", StringComparison.OrdinalIgnoreCase)
-                If t Is GetType(String) Then Return s
-                Dim dbl As Double
-                If Double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, dbl) Then
-                    If t Is GetType(Integer) Then Return CInt(Math.Max(Integer.MinValue, Math.Min(Integer.MaxValue, Math.Round(dbl))))
-                    Return Convert.ChangeType(dbl, t, CultureInfo.InvariantCulture)
-                End If
-            Catch
-            End Try
-            Return DBNull.Value
         End Function
 
         Private Shared Function MakeCmd(inner As SqliteConnection, sql As String, params As OleDbParameterCollection, n As Integer) As SqliteCommand
@@ -144,132 +119,136 @@ Namespace Global.System.Data.OleDb
             End Try
         End Function
 
-        ''' <summary>A statement that returns no rows runs at once and gives an empty reader.</summary>
-        Friend Shared Function ExecuteReader(inner As SqliteConnection, conn As OleDbConnection, text As String, params As OleDbParameterCollection, closeConn As OleDbConnection) As OleDbDataReader
+        ''' <summary>Runs a query and reads it in full, with Jet's column names (a name that two
+        ''' tables of the select share comes back as "table.column") and types (Int32 for integers,
+        ''' Double, DateTime for DATETIME, Boolean for BIT). Other statements run and give no rows.</summary>
+        Friend Shared Function Query(inner As SqliteConnection, conn As OleDbConnection, text As String, params As OleDbParameterCollection) As DataTable
             Dim plan As JetPlan = GetPlan(text)
-            If plan.Kind <> 0 OrElse Not plan.IsQuery Then Return New OleDbDataReader(Nothing, closeConn, ExecuteNonQuery(inner, conn, text, params))
+            If plan.Kind <> 0 OrElse Not plan.IsQuery Then
+                ExecuteNonQuery(inner, conn, text, params)
+                Return New DataTable()
+            End If
             Try
-                Dim cmd As SqliteCommand = MakeCmd(inner, plan.Sql, params, plan.ParamCount)
-                Dim r As SqliteDataReader = cmd.ExecuteReader()
-                Dim star As String() = Nothing
-                If plan.StarTables IsNot Nothing Then
-                    Dim counts As New List(Of String)
-                    For Each t As String In plan.StarTables
-                        For Each c As String() In TableInfo(inner, t)
-                            counts.Add(t)
-                        Next
-                    Next
-                    If counts.Count = r.FieldCount Then star = counts.ToArray()
-                End If
-                Return New OleDbDataReader(r, closeConn, -1, star)
+                Using cmd As SqliteCommand = MakeCmd(inner, plan.Sql, params, plan.ParamCount), r As SqliteDataReader = cmd.ExecuteReader()
+                    Return ReadAll(inner, r, plan.StarTables)
+                End Using
             Catch ex As SqliteException
                 Throw New OleDbException(ex.Message, ex)
             End Try
         End Function
 
-        ''' <summary>Jet names a column that two tables of a select share "table.column".</summary>
-        Friend Shared Sub QualifyDuplicateNames(r As SqliteDataReader, names As String(), starTables As String())
+        Private Shared Function ReadAll(inner As SqliteConnection, r As SqliteDataReader, starTables As String()) As DataTable
+            Dim n As Integer = r.FieldCount
+            Dim names(n - 1) As String
+            Dim types(n - 1) As Type
             Dim count As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
-            For Each n As String In names
-                count(n) = If(count.ContainsKey(n), count(n), 0) + 1
-            Next
-            Dim schema As DataTable = Nothing
-            If starTables Is Nothing Then
+            For i As Integer = 0 To n - 1
+                names(i) = r.GetName(i)
+                count(names(i)) = If(count.ContainsKey(names(i)), count(names(i)), 0) + 1
+                Dim t As Type = GetType(Object)
                 Try
-                    schema = r.GetSchemaTable()
+                    t = r.GetFieldType(i)
                 Catch
                 End Try
-            End If
-            For i As Integer = 0 To names.Length - 1
-                If count(names(i)) < 2 Then Continue For
-                Dim tbl As String = If(starTables IsNot Nothing, starTables(i), "")
-                If schema IsNot Nothing AndAlso i < schema.Rows.Count AndAlso schema.Columns.Contains("BaseTableName") Then tbl = Convert.ToString(schema.Rows(i)("BaseTableName"))
-                If tbl <> "" Then names(i) = tbl & "." & names(i)
+                If t Is GetType(Long) OrElse t Is GetType(Short) OrElse t Is GetType(Byte) Then t = GetType(Integer)
+                If t Is GetType(Single) OrElse t Is GetType(Decimal) Then t = GetType(Double)
+                types(i) = t
             Next
-        End Sub
+            If count.Values.Any(Function(c) c > 1) Then
+                ' the source table of each column: from the FROM list of "select *", else SQLite's metadata
+                Dim tables As New List(Of String)
+                If starTables IsNot Nothing Then
+                    For Each t As String In starTables
+                        tables.AddRange(TableInfo(inner, t).Select(Function(c) t))
+                    Next
+                End If
+                If tables.Count <> n Then
+                    tables.Clear()
+                    Try
+                        For Each row As DataRow In r.GetSchemaTable().Rows
+                            tables.Add(Convert.ToString(row("BaseTableName")))
+                        Next
+                    Catch
+                    End Try
+                End If
+                For i As Integer = 0 To Math.Min(n, tables.Count) - 1
+                    If count(names(i)) > 1 AndAlso tables(i) <> "" Then names(i) = tables(i) & "." & names(i)
+                Next
+            End If
+            Dim res As New DataTable()
+            For i As Integer = 0 To n - 1
+                Dim nm As String = names(i)
+                Dim k As Integer = 0
+                While res.Columns.Contains(nm)
+                    k += 1 : nm = names(i) & k
+                End While
+                res.Columns.Add(nm, types(i))
+            Next
+            res.BeginLoadData()
+            Dim vals(n - 1) As Object
+            While r.Read()
+                For i As Integer = 0 To n - 1
+                    vals(i) = DBNull.Value
+                    If r.IsDBNull(i) Then Continue For
+                    Try
+                        If types(i) Is GetType(DateTime) Then
+                            vals(i) = r.GetDateTime(i)
+                        Else
+                            Dim v As Object = r.GetValue(i)
+                            If types(i) Is GetType(Boolean) Then v = Convert.ToDouble(v, CultureInfo.InvariantCulture) <> 0
+                            vals(i) = If(types(i) Is GetType(Object) OrElse v.GetType() Is types(i), v, Convert.ChangeType(v, types(i), CultureInfo.InvariantCulture))
+                        End If
+                    Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+                    End Try ' a stored value that does not fit its column reads as Null
+                Next
+                res.LoadDataRow(vals, True)
+            End While
+            res.EndLoadData()
+            Return res
+        End Function
 
         '---------------------------------------------------------------- tokens
+        Private Shared ReadOnly TokenRx As New RegularExpressions.Regex(
+            "\s+|'(?:[^']|'')*'|""(?:[^""]|"""")*""|\[[^\]]*\]|`[^`]*`|#[^#]*#|\d+\.?\d*(?:[eE][+-]?\d+)?|\.\d+(?:[eE][+-]?\d+)?|" &
+            "[\p{L}_@$\u0080-\uFFFF][\p{L}\p{N}_$\u0080-\uFFFF]*|<>|<=|>=|!=|\|\||[\s\S]", RegularExpressions.RegexOptions.Compiled)
+
+        ''' <summary>Jet SQL -> nodes, parentheses as groups; "..." strings become '...', [..] and
+        ''' `..` names [..], #date# literals the stored date text, each ? a parameter @p0, @p1, ...</summary>
         Friend Shared Function Tokenize(sql As String, ByRef paramCount As Integer) As List(Of SqlNode)
             Dim stack As New Stack(Of List(Of SqlNode))
             Dim cur As New List(Of SqlNode)
-            Dim i As Integer = 0
-            Dim n As Integer = sql.Length
-            While i < n
-                Dim c As Char = sql(i)
-                If Char.IsWhiteSpace(c) Then
-                    i += 1
-                ElseIf c = "'"c OrElse c = """"c Then
-                    Dim sb As New StringBuilder()
-                    Dim j As Integer = i + 1
-                    While True
-                        If j >= n Then Throw New OleDbException("Syntax error in string in query expression.")
-                        If sql(j) = c Then
-                            If j + 1 < n AndAlso sql(j + 1) = c Then sb.Append(c) : j += 2 : Continue While
-                            Exit While
-                        End If
-                        sb.Append(sql(j)) : j += 1
-                    End While
-                    cur.Add(New SqlNode(NK.Str, "'" & sb.ToString().Replace("'", "''") & "'"))
-                    i = j + 1
+            For Each m As RegularExpressions.Match In TokenRx.Matches(sql)
+                Dim t As String = m.Value
+                Dim c As Char = t(0)
+                If Char.IsWhiteSpace(c) OrElse t = ";" Then Continue For
+                If (c = "'"c OrElse c = """"c OrElse c = "["c OrElse c = "#"c OrElse c = "`"c) AndAlso t.Length = 1 Then Throw New OleDbException("Syntax error (missing closing " & c & ") in query expression '" & sql & "'.")
+                If c = """"c Then
+                    cur.Add(New SqlNode(NK.Str, "'" & t.Substring(1, t.Length - 2).Replace("""""", """").Replace("'", "''") & "'"))
+                ElseIf c = "'"c Then
+                    cur.Add(New SqlNode(NK.Str, t))
                 ElseIf c = "["c OrElse c = "`"c Then
-                    Dim close As Char = If(c = "["c, "]"c, "`"c)
-                    Dim j As Integer = sql.IndexOf(close, i + 1)
-                    If j < 0 Then Throw New OleDbException("Invalid bracketing of name.")
-                    cur.Add(New SqlNode(NK.Quoted, "[" & sql.Substring(i + 1, j - i - 1) & "]"))
-                    i = j + 1
+                    cur.Add(New SqlNode(NK.Quoted, "[" & t.Substring(1, t.Length - 2) & "]"))
                 ElseIf c = "#"c Then
-                    Dim j As Integer = sql.IndexOf("#"c, i + 1)
-                    If j < 0 Then Throw New OleDbException("Syntax error in date in query expression.")
                     Dim d As DateTime
-                    If Not DateTime.TryParse(sql.Substring(i + 1, j - i - 1).Trim(), CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces, d) Then
-                        Throw New OleDbException("Syntax error in date in query expression '" & sql.Substring(i, j - i + 1) & "'.")
-                    End If
+                    If Not DateTime.TryParse(t.Trim("#"c).Trim(), CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then Throw New OleDbException("Syntax error in date in query expression '" & t & "'.")
                     cur.Add(New SqlNode(NK.Str, "'" & d.ToString(DateFormat, CultureInfo.InvariantCulture) & "'"))
-                    i = j + 1
                 ElseIf c = "?"c Then
-                    cur.Add(New SqlNode(NK.Param, "@p" & paramCount)) : paramCount += 1 : i += 1
-                ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso i + 1 < n AndAlso Char.IsDigit(sql(i + 1))) Then
-                    Dim j As Integer = i
-                    While j < n AndAlso (Char.IsDigit(sql(j)) OrElse sql(j) = "."c)
-                        j += 1
-                    End While
-                    If j < n AndAlso (sql(j) = "e"c OrElse sql(j) = "E"c) Then
-                        Dim k As Integer = j + 1
-                        If k < n AndAlso (sql(k) = "+"c OrElse sql(k) = "-"c) Then k += 1
-                        If k < n AndAlso Char.IsDigit(sql(k)) Then
-                            j = k
-                            While j < n AndAlso Char.IsDigit(sql(j))
-                                j += 1
-                            End While
-                        End If
-                    End If
-                    cur.Add(New SqlNode(NK.Num, sql.Substring(i, j - i)))
-                    i = j
-                ElseIf Char.IsLetter(c) OrElse c = "_"c OrElse AscW(c) > 127 OrElse c = "@"c OrElse c = "$"c Then
-                    Dim j As Integer = i + 1
-                    While j < n AndAlso (Char.IsLetterOrDigit(sql(j)) OrElse sql(j) = "_"c OrElse AscW(sql(j)) > 127 OrElse sql(j) = "$"c)
-                        j += 1
-                    End While
-                    cur.Add(New SqlNode(NK.Word, sql.Substring(i, j - i)))
-                    i = j
+                    cur.Add(New SqlNode(NK.Param, "@p" & paramCount)) : paramCount += 1
+                ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso t.Length > 1) Then
+                    cur.Add(New SqlNode(NK.Num, t))
+                ElseIf Char.IsLetter(c) OrElse c = "_"c OrElse c = "@"c OrElse c = "$"c OrElse AscW(c) > 127 Then
+                    cur.Add(New SqlNode(NK.Word, t))
                 ElseIf c = "("c Then
-                    stack.Push(cur) : cur = New List(Of SqlNode) : i += 1
+                    stack.Push(cur) : cur = New List(Of SqlNode)
                 ElseIf c = ")"c Then
-                    If stack.Count = 0 Then Throw New OleDbException("Syntax error: unbalanced ')'.")
+                    If stack.Count = 0 Then Throw New OleDbException("Syntax error (extra ')') in query expression '" & sql & "'.")
                     Dim g As New SqlNode(NK.Group, "", cur)
-                    cur = stack.Pop() : cur.Add(g) : i += 1
+                    cur = stack.Pop() : cur.Add(g)
                 Else
-                    Dim two As String = If(i + 1 < n, sql.Substring(i, 2), "")
-                    If two = "<>" OrElse two = "<=" OrElse two = ">=" OrElse two = "!=" OrElse two = "||" Then
-                        cur.Add(SqlNode.O(two)) : i += 2
-                    ElseIf c = ";"c Then
-                        i += 1
-                    Else
-                        cur.Add(SqlNode.O(c.ToString())) : i += 1
-                    End If
+                    cur.Add(SqlNode.O(t))
                 End If
-            End While
-            If stack.Count > 0 Then Throw New OleDbException("Syntax error: missing ')'.")
+            Next
+            If stack.Count > 0 Then Throw New OleDbException("Syntax error (missing ')') in query expression '" & sql & "'.")
             Return cur
         End Function
 
@@ -454,7 +433,6 @@ Namespace Global.System.Data.OleDb
                         Case "len" : src(j) = SqlNode.W("length")
                         Case "ucase" : src(j) = SqlNode.W("upper")
                         Case "lcase" : src(j) = SqlNode.W("lower")
-                        Case "nz" : src(j) = SqlNode.W("ifnull")
                     End Select
                 End If
             Next
@@ -498,7 +476,9 @@ Namespace Global.System.Data.OleDb
                 Dim startItem As Integer = ob
                 For j As Integer = ob To res.Count
                     If j = res.Count OrElse res(j).IsOp(",") OrElse res(j).IsWord("limit") Then
-                        If j - startItem = 1 AndAlso res(startItem).Kind = NK.Num Then res(startItem) = SqlNode.Grp(res(startItem), SqlNode.O("+"), New SqlNode(NK.Num, "0"))
+                        If startItem < j AndAlso res(startItem).Kind = NK.Num AndAlso (j - startItem = 1 OrElse (j - startItem = 2 AndAlso res(startItem + 1).IsWord("asc", "desc"))) Then
+                            res(startItem) = SqlNode.Grp(res(startItem), SqlNode.O("+"), New SqlNode(NK.Num, "0"))
+                        End If
                         startItem = j + 1
                         If j < res.Count AndAlso res(j).IsWord("limit") Then Exit For
                     End If
@@ -588,26 +568,8 @@ Namespace Global.System.Data.OleDb
             Dim tables As New List(Of String())                   ' {table, qualifier}
             Dim fe As Integer = FindWordAfter(sel, fromAt + 1, "where", "order", "group", "having")
             For Each item As List(Of SqlNode) In SplitTop(sel, fromAt + 1, fe)
-                Dim j As Integer = 0
-                While j < item.Count
-                    If item(j).Kind = NK.Word OrElse item(j).Kind = NK.Quoted Then
-                        If Not Keywords.Contains(item(j).Text) AndAlso Not item(j).IsWord("inner", "left", "right", "outer") Then
-                            Dim tbl As String = item(j).Text
-                            Dim q As String = tbl
-                            If j + 2 < item.Count AndAlso item(j + 1).IsWord("as") Then
-                                q = item(j + 2).Text : j += 2
-                            ElseIf j + 1 < item.Count AndAlso (item(j + 1).Kind = NK.Word OrElse item(j + 1).Kind = NK.Quoted) AndAlso Not Keywords.Contains(item(j + 1).Text) AndAlso Not item(j + 1).IsWord("inner", "left", "right", "outer") Then
-                                q = item(j + 1).Text : j += 1
-                            End If
-                            tables.Add({Unquote(tbl), q})
-                            ' skip an ON condition
-                            Dim onAt As Integer = FindWord(item, j + 1, "on")
-                            Dim nextJoin As Integer = FindWord(item, j + 1, "join")
-                            If onAt > 0 AndAlso (nextJoin < 0 OrElse onAt < nextJoin) Then j = If(nextJoin < 0, item.Count, nextJoin)
-                        End If
-                    End If
-                    j += 1
-                End While
+                If item.Count = 0 OrElse item.Count > 3 OrElse item(0).Kind = NK.Group Then Throw New OleDbException("UPDATE over this FROM list is not supported.")
+                tables.Add({Unquote(item(0).Text), item(item.Count - 1).Text})   ' t, t alias, t AS alias
             Next
             ' SET items -> (table index, column, value expression)
             Dim targets As New List(Of Integer)
@@ -777,22 +739,25 @@ Namespace Global.System.Data.OleDb
             Next
             Dim sb As New StringBuilder()
             Dim q As String = "[" & tname & "]"
+            ' a Null for a NOT NULL column with a default gets the default, as .NET's builder leaves it out
+            Dim value As Func(Of String(), String) = Function(c) If(c(2) <> "0" AndAlso c(3) IsNot Nothing, "ifnull(?, " & c(3) & ")", "?")
+            Dim param As Action(Of String, DataRowVersion) = Sub(col, ver) cmd.Parameters.Add(New OleDbParameter With {.ParameterName = "@" & col, .SourceColumn = col, .SourceVersion = ver})
             If kind = StatementType.Insert Then
                 sb.Append("INSERT INTO " & q & " (")
                 Dim vals As New StringBuilder()
                 For Each c As String() In setCols
                     If vals.Length > 0 Then sb.Append(", ") : vals.Append(", ")
                     sb.Append("[" & c(0) & "]")
-                    vals.Append(If(c(2) <> "0" AndAlso c(3) IsNot Nothing, "ifnull(?, " & c(3) & ")", "?"))
-                    cmd.Parameters.Add(New OleDbParameter("@" & c(0), OleDbType.Empty) With {.SourceColumn = c(0)}).ResetDbType()
+                    vals.Append(value(c))
+                    param(c(0), DataRowVersion.Current)
                 Next
                 If setCols.Count = 0 Then sb.Length -= 2 : sb.Append(" DEFAULT VALUES") Else sb.Append(") VALUES (" & vals.ToString() & ")")
             Else
                 If kind = StatementType.Update Then
                     sb.Append("UPDATE " & q & " SET ")
                     For k As Integer = 0 To setCols.Count - 1
-                        sb.Append(If(k > 0, ", [", "[") & setCols(k)(0) & "] = ?")
-                        cmd.Parameters.Add(New OleDbParameter("@" & setCols(k)(0), OleDbType.Empty) With {.SourceColumn = setCols(k)(0)}).ResetDbType()
+                        sb.Append(If(k > 0, ", [", "[") & setCols(k)(0) & "] = " & value(setCols(k)))
+                        param(setCols(k)(0), DataRowVersion.Current)
                     Next
                 Else
                     sb.Append("DELETE FROM " & q)
@@ -801,7 +766,7 @@ Namespace Global.System.Data.OleDb
                 Dim keys As List(Of String()) = If(pkCount > 0, info.FindAll(Function(c) c(4) <> "0"), setCols)
                 For k As Integer = 0 To keys.Count - 1
                     sb.Append(If(k > 0, " AND [", "[") & keys(k)(0) & "] IS ?")
-                    cmd.Parameters.Add(New OleDbParameter("@Original_" & keys(k)(0), OleDbType.Empty) With {.SourceColumn = keys(k)(0), .SourceVersion = DataRowVersion.Original}).ResetDbType()
+                    param(keys(k)(0), DataRowVersion.Original)
                 Next
             End If
             cmd.CommandText = sb.ToString()
@@ -823,42 +788,39 @@ Namespace Global.System.Data.OleDb
             Dim sheet As NPOI.SS.UserModel.ISheet = wb.CreateSheet(plan.XlsSheet)
             Dim dateStyle As NPOI.SS.UserModel.ICellStyle = wb.CreateCellStyle()
             dateStyle.DataFormat = wb.CreateDataFormat().GetFormat("yyyy-mm-dd hh:mm:ss")
-            Dim count As Integer = 0
+            Dim t As DataTable
             Try
-                Using cmd As SqliteCommand = MakeCmd(inner, plan.Sql, params, plan.ParamCount)
-                    Using r As New OleDbDataReader(cmd.ExecuteReader(), Nothing, 0)
-                        Dim head As NPOI.SS.UserModel.IRow = sheet.CreateRow(0)
-                        For c As Integer = 0 To r.FieldCount - 1
-                            head.CreateCell(c).SetCellValue(r.GetName(c))
-                        Next
-                        While r.Read()
-                            count += 1
-                            Dim row As NPOI.SS.UserModel.IRow = sheet.CreateRow(count)
-                            For c As Integer = 0 To r.FieldCount - 1
-                                Dim v As Object = r.GetValue(c)
-                                If TypeOf v Is DBNull Then Continue For
-                                Dim cell As NPOI.SS.UserModel.ICell = row.CreateCell(c)
-                                If TypeOf v Is DateTime Then
-                                    cell.SetCellValue(CDate(v)) : cell.CellStyle = dateStyle
-                                ElseIf TypeOf v Is Boolean Then
-                                    cell.SetCellValue(CBool(v))
-                                ElseIf TypeOf v Is String OrElse TypeOf v Is Byte() Then
-                                    Dim s As String = If(TypeOf v Is String, CStr(v), "")
-                                    cell.SetCellValue(If(s.Length > 32767, s.Substring(0, 32767), s))
-                                Else
-                                    cell.SetCellValue(Convert.ToDouble(v, CultureInfo.InvariantCulture))
-                                End If
-                            Next
-                        End While
-                    End Using
+                Using cmd As SqliteCommand = MakeCmd(inner, plan.Sql, params, plan.ParamCount), r As SqliteDataReader = cmd.ExecuteReader()
+                    t = ReadAll(inner, r, Nothing)
                 End Using
             Catch ex As SqliteException
                 Throw New OleDbException(ex.Message, ex)
             End Try
+            Dim head As NPOI.SS.UserModel.IRow = sheet.CreateRow(0)
+            For c As Integer = 0 To t.Columns.Count - 1
+                head.CreateCell(c).SetCellValue(t.Columns(c).ColumnName)
+            Next
+            For i As Integer = 0 To t.Rows.Count - 1
+                Dim row As NPOI.SS.UserModel.IRow = sheet.CreateRow(i + 1)
+                For c As Integer = 0 To t.Columns.Count - 1
+                    Dim v As Object = t.Rows(i)(c)
+                    If TypeOf v Is DBNull Then Continue For
+                    Dim cell As NPOI.SS.UserModel.ICell = row.CreateCell(c)
+                    If TypeOf v Is DateTime Then
+                        cell.SetCellValue(CDate(v)) : cell.CellStyle = dateStyle
+                    ElseIf TypeOf v Is Boolean Then
+                        cell.SetCellValue(CBool(v))
+                    ElseIf TypeOf v Is String Then
+                        cell.SetCellValue(Microsoft.VisualBasic.Strings.Left(CStr(v), 32767))
+                    ElseIf Not TypeOf v Is Byte() Then
+                        cell.SetCellValue(Convert.ToDouble(v, CultureInfo.InvariantCulture))
+                    End If
+                Next
+            Next
             Using fs As New IO.FileStream(plan.XlsPath, IO.FileMode.Create, IO.FileAccess.Write)
                 wb.Write(fs)
             End Using
-            Return count
+            Return t.Rows.Count
         End Function
     End Class
 
