@@ -99,12 +99,11 @@ Module Module1
         Dim je As New JetEngine
         ' CompactDatabase fails if the target file already exists.
         If My.Computer.FileSystem.FileExists((Application.StartupPath & "\temp.mdb")) Then
-            My.Computer.FileSystem.DeleteFile((Application.StartupPath & "\temp.mdb"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile((Application.StartupPath & "\temp.mdb"))
         End If
         je.CompactDatabase(conn.ConnectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb")
-        ' The original is removed only after compacting returns; removed files go to the Recycle
-        ' Bin.
-        My.Computer.FileSystem.DeleteFile((Application.StartupPath & "\paiban.mdb"), FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        ' The original is removed only after compacting returns.
+        My.Computer.FileSystem.DeleteFile((Application.StartupPath & "\paiban.mdb"))
         My.Computer.FileSystem.MoveFile((Application.StartupPath & "\temp.mdb"), (Application.StartupPath & "\paiban.mdb"))
     End Sub
     ''' <summary>
