@@ -15,6 +15,11 @@ Public Class Formbanshu
     Public adapter1 As New System.Data.OleDb.OleDbDataAdapter
     Public bsreport6 As New BindingSource
     Public bsreport7 As New BindingSource
+    ' Each opening starts from a new window: the closed one would keep the other mode's grid
+    ' columns and data member.
+    Private Sub Formbanshu_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Me.Dispose()
+    End Sub
     Private Sub Formbanshu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.RiqileixingTableAdapter.Fill(Me.PaibanDataSet.riqileixing)
         Me.JibenxinxiTableAdapter.Fill(Me.PaibanDataSet.jibenxinxi)
@@ -135,6 +140,8 @@ Public Class Formbanshu
 
             adapter1.Update(dataset, "report7")
 
+            DataGridView1.BindingContext = New BindingContext ' Mono shows an empty extra row per added row until it binds again.
+            DataGridView2.BindingContext = New BindingContext
             DataGridView1.Columns(0).Visible = False
             DataGridView2.Columns(0).Visible = False
             ' Both grids share the same location and size. Checking RadioButton1 fires its
@@ -190,6 +197,7 @@ Public Class Formbanshu
             DataGridView1.DataMember = "lxbs"
             ' The generated colN columns are replaced by columns headed with shift names.
             ' DataPropertyName still binds each one to its colN field.
+            DataGridView1.AutoGenerateColumns = False ' Mono would generate them again when it binds.
             DataGridView1.Columns.Clear()
 
             DataGridView1.Columns.Add("人员", "人员")
@@ -238,6 +246,7 @@ Public Class Formbanshu
             con.Close()
             DataGridView2.DataSource = dsmap
             DataGridView2.DataMember = "lxbsmap"
+            DataGridView2.AutoGenerateColumns = False ' Mono would generate them again when it binds.
             DataGridView2.Columns.Clear()
 
             DataGridView2.Columns.Add("人员", "人员")
