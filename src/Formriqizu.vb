@@ -35,21 +35,16 @@ Public Class Formriqizu
                 dgvr.Cells(columnnumber).Value = baohanriqi.Contains("@@" & DataGridView1.Columns(columnnumber).Name & "@@")
             Next
         Next
+        RedoSerialNo()
     End Sub
 
+    ' Column 0 is unbound; the numbers are rewritten after every fill, add and delete (under Mono the
+    ' numbers set from the grid's RowsAdded do not show).
     Private Sub RedoSerialNo()
         Dim i As Integer
         For i = 0 To DataGridView1.RowCount - 1
             DataGridView1.Item(0, i).Value = i + 1
         Next i
-    End Sub
-
-    Private Sub DataGridView1_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
-        RedoSerialNo()
-    End Sub
-
-    Private Sub DataGridView1_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
-        RedoSerialNo()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -101,6 +96,7 @@ Public Class Formriqizu
         ' row a second time once it is committed.
         Me.PaibanDataSet.riqizu.Rows.Add(Me.PaibanDataSet.riqizu.NewRow())
         zubs.MoveLast()
+        RedoSerialNo()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -116,6 +112,7 @@ Public Class Formriqizu
         For Each dgvr As DataGridViewRow In DataGridView1.SelectedRows
             CType(dgvr.DataBoundItem, DataRowView).Delete()
         Next
+        RedoSerialNo()
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
