@@ -12,6 +12,7 @@ Public Module Ui
     Private pump As Control
     Private waiting As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     Private seen As New List(Of Form)
+    Private handlerFailure As Exception
 
     Friend ReadOnly Property Forms As WindowsApplication1.My.MyProject.MyForms
         Get
@@ -93,10 +94,14 @@ Public Module Ui
                             failure = ex
                         End Try
                     End Sub)
+        If failure Is Nothing Then failure = handlerFailure
+        handlerFailure = Nothing
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    ' The next modal window of that name goes to the handler, which should close it.
+    ' The next modal window of that name goes to the handler, which should close it. The handler
+    ' runs from the message loop, so the windows it opens are answered too; a failure in it closes
+    ' the window and fails the test.
     Public Sub WhenShown(ByVal name As String, ByVal handler As Action(Of Form))
         waiting.Enqueue(New KeyValuePair(Of String, Action(Of Form))(name, handler))
     End Sub
@@ -114,7 +119,15 @@ Public Module Ui
                 pick.PerformClick()
             ElseIf waiting.Count > 0 AndAlso f.Modal AndAlso f.Name = waiting.Peek().Key Then
                 seen.Add(f)
-                waiting.Dequeue().Value.Invoke(f)
+                Dim handler = waiting.Dequeue().Value
+                pump.BeginInvoke(New MethodInvoker(Sub()
+                                                       Try
+                                                           handler(f)
+                                                       Catch ex As Exception
+                                                           handlerFailure = ex
+                                                           f.Close()
+                                                       End Try
+                                                   End Sub))
             End If
         Next
     End Sub
