@@ -174,7 +174,6 @@ Partial Class Formrenyuanzu
         '
         Me.bs.DataMember = "jibenxinxi"
         Me.bs.DataSource = Me.PaibanDataSet
-        Me.bs.Sort = "idid"
         '
         'JibenxinxiTableAdapter
         '

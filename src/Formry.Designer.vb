@@ -89,7 +89,6 @@ Partial Class Formry
         '
         Me.bs.DataMember = "jibenxinxi"
         Me.bs.DataSource = Me.PaibanDataSet
-        Me.bs.Sort = "idid"
         '
         'PaibanDataSet
         '
