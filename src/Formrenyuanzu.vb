@@ -353,9 +353,9 @@ Public Class Formrenyuanzu
         End If
         Dim row As DataGridViewRow
         For Each row In DataGridView1.SelectedRows
-            ' Removing a bound grid row deletes the group from zubs. The database changes only on
+            ' Deleting the bound row deletes the group from zubs. The database changes only on
             ' save.
-            DataGridView1.Rows.Remove(row)
+            CType(row.DataBoundItem, DataRowView).Delete()
         Next
 
     End Sub

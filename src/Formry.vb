@@ -253,10 +253,10 @@ Public Class Formry
         If DataGridView1.SelectedRows.Count = 0 Then MsgBox("请先选择人员，方法是通过人员行的最左端选择，支持Ctrl,Shift和鼠标多选。再点击删除按钮或delete键。", , "删除人员") : Exit Sub
         If MsgBox("确定删除选定人员吗？", MsgBoxStyle.YesNo, "删除人员") = MsgBoxResult.No Then Exit Sub
         Dim roow As DataGridViewRow
-        ' Removing grid rows only deletes the bound rows in the dataset. The database changes on
+        ' Deleting the bound rows marks them Deleted in the dataset. The database changes on
         ' Button1_Click or on closing.
         For Each roow In DataGridView1.SelectedRows
-            DataGridView1.Rows.Remove(roow)
+            CType(roow.DataBoundItem, DataRowView).Delete()
         Next
     End Sub
 

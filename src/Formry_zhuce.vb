@@ -35,10 +35,10 @@ Public Class Formry_zhuce
         ' Style 4 shows Yes and No buttons.
         If MsgBox("确定删除选定人员吗？", 4, "删除人员") = MsgBoxResult.No Then Exit Sub
 
-        ' Removing a bound grid row only marks the data row deleted; the database changes when
+        ' Deleting the bound row only marks the data row deleted; the database changes when
         ' Update runs on save.
         For Each dgvRow In DataGridView1.SelectedRows
-            DataGridView1.Rows.Remove(dgvRow)
+            CType(dgvRow.DataBoundItem, DataRowView).Delete()
         Next
 
     End Sub
