@@ -152,7 +152,8 @@ Public Class Formrenyuanzu
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         savebiao()
-        ididsw()
+        ' savebiao leaves no unsaved change only when it saved; a refused save keeps the moves for later.
+        If Not PaibanDataSet.HasChanges() Then ididsw()
 
         ' Re-enables moving, which adding a group switched off.
         Button5.Enabled = True
