@@ -560,12 +560,10 @@ Public Class Formry
         ' ReadAllText without an encoding reads UTF-8 by default, which matches the UTF-8
         ' requirement shown in Label1.
         str = My.Computer.FileSystem.ReadAllText(op.FileName)
-        ' vbCrLf is converted to a Char here, so the text is split at CR only. Every line after
-        ' the first keeps a leading LF, which is removed below.
-        s = str.Split(vbCrLf)
+        ' Lines may end in CRLF or in LF alone.
+        s = str.Split({vbCrLf, vbLf}, StringSplitOptions.None)
         For Each s1 In s
-            ' The whole file is rejected before any row is added. The limit counts the leading LF,
-            ' so lines after the first allow 19 visible characters.
+            ' The whole file is rejected before any row is added.
             If s1.Length > 20 Then
                 MsgBox("姓名格式不符要求。")
                 Exit Sub
