@@ -337,7 +337,10 @@ Public Class Formrenyuanzu
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        zubs.AddNew()
+        ' Under Mono a row from AddNew() is announced to the grid again when it is committed, which
+        ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
+        PaibanDataSet.renyuanzu.Rows.Add(PaibanDataSet.renyuanzu.NewRow())
+        zubs.MoveLast()
         ' Moving stays blocked until a save, because a move records idid values that ididsw
         ' matches against the saved rules.
         Button5.Enabled = False

@@ -239,7 +239,10 @@ Public Class Formry
     ''' </summary>
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim rowv As DataRowView
-        bs.AddNew()
+        ' Under Mono a row from bs.AddNew() is announced to the grid again when it is committed, which
+        ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
+        PaibanDataSet.jibenxinxi.Rows.Add(PaibanDataSet.jibenxinxi.NewRow())
+        bs.MoveLast()
         Dim drow As paibanDataSet.jibenxinxiRow
         rowv = bs.Current
         drow = rowv.Row

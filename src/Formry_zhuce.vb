@@ -14,7 +14,10 @@ Public Class Formry_zhuce
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
-        bs.AddNew()
+        ' Under Mono a row from bs.AddNew() is announced to the grid again when it is committed, which
+        ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
+        PaibanDataSet.jibenxinxi.Rows.Add(PaibanDataSet.jibenxinxi.NewRow())
+        bs.MoveLast()
         Dim drv As DataRowView = CType(bs.Current, DataRowView)
 
         ' bs.Current 是当前行的 DataRowView，drv.Row 是对应的数据行
