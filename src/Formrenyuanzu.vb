@@ -152,7 +152,8 @@ Public Class Formrenyuanzu
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         savebiao()
-        ididsw()
+        ' savebiao leaves no unsaved change only when it saved; a refused save keeps the moves for later.
+        If Not PaibanDataSet.HasChanges() Then ididsw()
 
         ' Re-enables moving, which adding a group switched off.
         Button5.Enabled = True
@@ -336,7 +337,10 @@ Public Class Formrenyuanzu
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        zubs.AddNew()
+        ' Under Mono a row from AddNew() is announced to the grid again when it is committed, which
+        ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
+        PaibanDataSet.renyuanzu.Rows.Add(PaibanDataSet.renyuanzu.NewRow())
+        zubs.MoveLast()
         ' Moving stays blocked until a save, because a move records idid values that ididsw
         ' matches against the saved rules.
         Button5.Enabled = False
@@ -353,9 +357,9 @@ Public Class Formrenyuanzu
         End If
         Dim row As DataGridViewRow
         For Each row In DataGridView1.SelectedRows
-            ' Removing a bound grid row deletes the group from zubs. The database changes only on
+            ' Deleting the bound row deletes the group from zubs. The database changes only on
             ' save.
-            DataGridView1.Rows.Remove(row)
+            CType(row.DataBoundItem, DataRowView).Delete()
         Next
 
     End Sub

@@ -239,7 +239,10 @@ Public Class Formry
     ''' </summary>
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim rowv As DataRowView
-        bs.AddNew()
+        ' Under Mono a row from bs.AddNew() is announced to the grid again when it is committed, which
+        ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
+        PaibanDataSet.jibenxinxi.Rows.Add(PaibanDataSet.jibenxinxi.NewRow())
+        bs.MoveLast()
         Dim drow As paibanDataSet.jibenxinxiRow
         rowv = bs.Current
         drow = rowv.Row
@@ -253,10 +256,10 @@ Public Class Formry
         If DataGridView1.SelectedRows.Count = 0 Then MsgBox("请先选择人员，方法是通过人员行的最左端选择，支持Ctrl,Shift和鼠标多选。再点击删除按钮或delete键。", , "删除人员") : Exit Sub
         If MsgBox("确定删除选定人员吗？", MsgBoxStyle.YesNo, "删除人员") = MsgBoxResult.No Then Exit Sub
         Dim roow As DataGridViewRow
-        ' Removing grid rows only deletes the bound rows in the dataset. The database changes on
+        ' Deleting the bound rows marks them Deleted in the dataset. The database changes on
         ' Button1_Click or on closing.
         For Each roow In DataGridView1.SelectedRows
-            DataGridView1.Rows.Remove(roow)
+            CType(roow.DataBoundItem, DataRowView).Delete()
         Next
     End Sub
 
@@ -560,12 +563,10 @@ Public Class Formry
         ' ReadAllText without an encoding reads UTF-8 by default, which matches the UTF-8
         ' requirement shown in Label1.
         str = My.Computer.FileSystem.ReadAllText(op.FileName)
-        ' vbCrLf is converted to a Char here, so the text is split at CR only. Every line after
-        ' the first keeps a leading LF, which is removed below.
-        s = str.Split(vbCrLf)
+        ' Lines may end in CRLF or in LF alone.
+        s = str.Split({vbCrLf, vbLf}, StringSplitOptions.None)
         For Each s1 In s
-            ' The whole file is rejected before any row is added. The limit counts the leading LF,
-            ' so lines after the first allow 19 visible characters.
+            ' The whole file is rejected before any row is added.
             If s1.Length > 20 Then
                 MsgBox("姓名格式不符要求。")
                 Exit Sub

@@ -14,7 +14,10 @@ Public Class Formry_zhuce
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
-        bs.AddNew()
+        ' Under Mono a row from bs.AddNew() is announced to the grid again when it is committed, which
+        ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
+        PaibanDataSet.jibenxinxi.Rows.Add(PaibanDataSet.jibenxinxi.NewRow())
+        bs.MoveLast()
         Dim drv As DataRowView = CType(bs.Current, DataRowView)
 
         ' bs.Current 是当前行的 DataRowView，drv.Row 是对应的数据行
@@ -35,10 +38,10 @@ Public Class Formry_zhuce
         ' Style 4 shows Yes and No buttons.
         If MsgBox("确定删除选定人员吗？", 4, "删除人员") = MsgBoxResult.No Then Exit Sub
 
-        ' Removing a bound grid row only marks the data row deleted; the database changes when
+        ' Deleting the bound row only marks the data row deleted; the database changes when
         ' Update runs on save.
         For Each dgvRow In DataGridView1.SelectedRows
-            DataGridView1.Rows.Remove(dgvRow)
+            CType(dgvRow.DataBoundItem, DataRowView).Delete()
         Next
 
     End Sub
