@@ -139,7 +139,7 @@ Partial Class Formrule
         'bs
         '
         Me.bs.DataMember = "paichutiaojian"
-        Me.bs.DataSource = Me.PaibanDataSetBindingSource
+        Me.bs.DataSource = Me.PaibanDataSet 'Mono does not resolve the DataMember through PaibanDataSetBindingSource
         '
         'PaibanDataSetBindingSource
         '
@@ -399,7 +399,6 @@ Partial Class Formrule
         '
         Me.bsbanci.DataMember = "banci"
         Me.bsbanci.DataSource = Me.PaibanDataSet
-        Me.bsbanci.Sort = "qishishijian"
         '
         'BanciTableAdapter
         '
@@ -536,6 +535,7 @@ Partial Class Formrule
         CType(Me.bsrenyuan, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsdate, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsbanci, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.bsbanci.Sort = "qishishijian" 'Mono takes the Sort only after EndInit
         CType(Me.bsrenyuanzu, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsriqizu, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.bsbancizu, System.ComponentModel.ISupportInitialize).EndInit()
