@@ -388,7 +388,7 @@ Public Class Formrule
     ''' Clearing the items also clears the previous selection, so ComboBox1 is empty until the user
     ''' picks again.
     ''' </summary>
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer
         Dim row11 As paibanDataSet.renyuanzuRow
         Dim row22 As paibanDataSet.jibenxinxiRow
@@ -489,7 +489,7 @@ Public Class Formrule
         End If
     End Sub
 
-    Private Sub taizhanchange()
+    Private Sub taizhanchange() Handles RadioButton2.CheckedChanged
         Dim i As Integer
         Dim row11 As paibanDataSet.renyuanzuRow
         Dim row22 As paibanDataSet.jibenxinxiRow
@@ -533,7 +533,7 @@ Public Class Formrule
     Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim selectedRow As DataGridViewRow
         For Each selectedRow In Me.DataGridView1.SelectedRows
-            Me.DataGridView1.Rows.Remove(selectedRow)
+            CType(selectedRow.DataBoundItem, DataRowView).Delete()
         Next
 
 
