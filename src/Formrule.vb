@@ -356,6 +356,7 @@ Public Class Formrule
         ' The new row is committed to the table as Added by EndEdit. It reaches the database only
         ' through Save or on closing.
         bs.AddNew()
+        bs.MoveLast() 'Mono leaves the position where it was
         co = bs.Current
 
         row11 = co.Row
