@@ -356,6 +356,7 @@ Public Class Formrule
         ' The new row is committed to the table as Added by EndEdit. It reaches the database only
         ' through Save or on closing.
         bs.AddNew()
+        bs.MoveLast() 'Mono leaves the position where it was
         co = bs.Current
 
         row11 = co.Row
@@ -388,7 +389,7 @@ Public Class Formrule
     ''' Clearing the items also clears the previous selection, so ComboBox1 is empty until the user
     ''' picks again.
     ''' </summary>
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer
         Dim row11 As paibanDataSet.renyuanzuRow
         Dim row22 As paibanDataSet.jibenxinxiRow
@@ -489,7 +490,7 @@ Public Class Formrule
         End If
     End Sub
 
-    Private Sub taizhanchange()
+    Private Sub taizhanchange() Handles RadioButton2.CheckedChanged
         Dim i As Integer
         Dim row11 As paibanDataSet.renyuanzuRow
         Dim row22 As paibanDataSet.jibenxinxiRow
@@ -533,7 +534,7 @@ Public Class Formrule
     Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim selectedRow As DataGridViewRow
         For Each selectedRow In Me.DataGridView1.SelectedRows
-            Me.DataGridView1.Rows.Remove(selectedRow)
+            CType(selectedRow.DataBoundItem, DataRowView).Delete()
         Next
 
 
