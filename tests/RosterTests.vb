@@ -60,23 +60,16 @@ Public Class RosterTests
         Days(2)
     End Sub
 
-    ' Opens the window from the main menu and runs the job from the window's own message loop,
-    ' where the dialogs that the job opens are answered too; then closes the window.
+    ' Opens the window from the main menu, runs the job in it and closes it.
     Private Shared Sub Open(ByVal item As String, ByVal job As Action(Of Form))
-        Dim failure As Exception = Nothing
-        Ui.WhenShown(item, Sub(f) f.BeginInvoke(Sub()
-                                                    Try
-                                                        job(f)
-                                                    Catch ex As Exception
-                                                        failure = ex
-                                                    End Try
-                                                    f.Close()
-                                                End Sub))
+        Ui.WhenShown(item, Sub(f)
+                               job(f)
+                               f.Close()
+                           End Sub)
         Ui.Run(Sub()
                    Ui.Forms.Form1.Show()
                    CType(Ui.Forms.Form1.MenuStrip1.Items(item & "ToolStripMenuItem"), ToolStripMenuItem).PerformClick()
                End Sub)
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
     Private Shared Sub Paiban(ByVal job As Action(Of Formpaiban))
