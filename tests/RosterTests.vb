@@ -87,10 +87,8 @@ Public Class RosterTests
         Return String.Join(" ", Assigned().GroupBy(Function(a) a.Substring(0, a.LastIndexOf(" "))).Select(Function(g) String.Join("", g.Select(Function(a) a.Substring(a.LastIndexOf(" ") + 1)))))
     End Function
 
-    ' The shown cells of a grid, row by row, as "A,2,0" (Mono binds the cells of a grid once it
-    ' has been shown).
+    ' The shown cells of a grid, row by row, as "A,2,0".
     Private Shared Function Shown(ByVal g As DataGridView) As String()
-        Application.DoEvents()
         Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell)().Where(Function(c) c.Visible).Select(Function(c) Convert.ToString(c.Value).Trim()))).ToArray()
     End Function
 
