@@ -1,68 +1,11 @@
 Imports System.IO
-Imports Mono.Data.Sqlite
 
 ' 人员设置, 人员组 and the registration dialog with 裁减人员, opened as Form1 and the licence check open them.
 Public Class PeopleTests
 
-    Private Sub Sql(ByVal ParamArray statements() As String)
-        Using con As New SqliteConnection("Data Source=" & Ui.Database)
-            con.Open()
-            For Each s In statements
-                Using cmd = con.CreateCommand()
-                    cmd.CommandText = s
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-    End Sub
-
     Private Function Column(ByVal sql As String) As String()
         Return Ui.Query(sql).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
     End Function
-
-    Private failure As Exception
-
-    ' Ui hands a window over inside its timer tick, which Mono does not run again before the handler
-    ' returns, and may do so while the window is still loading (Mono shows it before Load, where the
-    ' licence check may open Formzhuce) or within its Shown handler (Formrenyuanzu's calls DoEvents).
-    ' So the screen is driven from a timer of its own once it is on top and Shown is over.
-    Private Function Later(ByVal drive As Action(Of Form)) As Action(Of Form)
-        Return Sub(f)
-                   Dim t As New Timer With {.Interval = 50}
-                   AddHandler t.Tick, Sub()
-                                          If New StackTrace().GetFrames().Any(Function(s) s.GetMethod().Name = "OnShown") Then Exit Sub
-                                          If Application.OpenForms.Cast(Of Form).Last(Function(o) o.Visible) IsNot f Then Exit Sub
-                                          t.Stop()
-                                          Try
-                                              drive(f)
-                                          Catch ex As Exception
-                                              failure = ex
-                                          End Try
-                                          Try
-                                              If f.Visible Then f.Close()
-                                          Catch ex As Exception
-                                              If failure Is Nothing Then failure = ex
-                                              f.Dispose()
-                                          End Try
-                                      End Sub
-                   t.Start()
-               End Sub
-    End Function
-
-    ' Opens 人员设置 or 人员组 from Form1's menu (Formry_zhuce, which only Formzhuce opens, directly);
-    ' the handler drives the screen, which is then closed.
-    Private Sub Open(ByVal screen As String, ByVal drive As Action(Of Form))
-        Ui.WhenShown(screen, Later(drive))
-        Ui.Run(Sub()
-                   Ui.Forms.Form1.Show()
-                   Select Case screen
-                       Case "Formry" : Ui.Forms.Form1.FormryToolStripMenuItem.PerformClick()
-                       Case "Formrenyuanzu" : Ui.Forms.Form1.FormrenyuanzuToolStripMenuItem.PerformClick()
-                       Case Else : Ui.Forms.Formry_zhuce.ShowDialog()
-                   End Select
-               End Sub)
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
 
     ' Answers the next file dialog with this file.
     Private Sub Pick(ByVal file As String)
@@ -103,7 +46,7 @@ Public Class PeopleTests
     <Fact>
     Public Sub AddedPeopleAreSavedOnTheFirstTrialRun()
         Ui.Fresh()
-        Open("Formry", Sub(f)
+        Ui.Open("Formry", Sub(f)
                            Add(f, "Zhang")
                            Add(f, "Li")
                            CType(f, Formry).Button1.PerformClick()
@@ -118,8 +61,8 @@ Public Class PeopleTests
     <Fact>
     Public Sub SelectedPeopleAreDeletedAndSavedOnClose()
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
-        Open("Formry", Sub(f) Delete(f, 0, 2))
+        Ui.Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
+        Ui.Open("Formry", Sub(f) Delete(f, 0, 2))
         Assert.Equal({"B"}, Column("select name from jibenxinxi"))
         Assert.Equal({"确定删除选定人员吗？"}, Ui.Messages.ToArray())
     End Sub
@@ -127,10 +70,10 @@ Public Class PeopleTests
     <Fact>
     Public Sub MovedPersonTakesGroupsAndRulesAlong()
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values ('A'), ('B')",
-            "insert into renyuanzu (name, baohanrenyuan) values ('G', '@@1@@')",
-            "insert into paichutiaojian (renyuanidid, xuandingrenyuanzu) values ('@1@', 0), ('@1@', 1)")
-        Open("Formry", Sub(f)
+        Ui.Sql("insert into jibenxinxi (name) values ('A'), ('B')")
+        Ui.Sql("insert into renyuanzu (name, baohanrenyuan) values ('G', '@@1@@')")
+        Ui.Sql("insert into paichutiaojian (renyuanidid, xuandingrenyuanzu) values ('@1@', 0), ('@1@', 1)")
+        Ui.Open("Formry", Sub(f)
                            Click(f, "Button6")
                            Click(f, "Button1")
                        End Sub)
@@ -145,7 +88,7 @@ Public Class PeopleTests
         Dim names = Path.Combine(Path.GetTempPath(), "people-in.txt"), back = Path.Combine(Path.GetTempPath(), "people-out.txt")
         File.WriteAllText(names, "Wang" & vbCrLf & "Zhao" & vbLf & "Qian" & vbLf)
         File.Delete(back)
-        Open("Formry", Sub(f)
+        Ui.Open("Formry", Sub(f)
                            Pick(names)
                            CType(f, Formry).Button7.PerformClick()
                            Pick(back)
@@ -158,8 +101,8 @@ Public Class PeopleTests
     <Fact>
     Public Sub TicksAreSavedAsGroupMembers()
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
-        Open("Formrenyuanzu", Sub(f)
+        Ui.Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
+        Ui.Open("Formrenyuanzu", Sub(f)
                                   Dim zu = CType(f, Formrenyuanzu), grid = zu.DataGridView1
                                   Add(f, "G1")
                                   Add(f, "G2")
@@ -180,10 +123,10 @@ Public Class PeopleTests
     <Fact>
     Public Sub DeletedGroupsGoAndMovedGroupsTakeTheirRulesAlong()
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values ('A')",
-            "insert into renyuanzu (name, baohanrenyuan) values ('G1', '@@'), ('G2', '@@1@@'), ('G3', '@@'), ('G4', '@@')",
-            "insert into paichutiaojian (renyuanidid, xuandingrenyuanzu) values ('@4@', 1), ('@2@', 0)")
-        Open("Formrenyuanzu", Sub(f)
+        Ui.Sql("insert into jibenxinxi (name) values ('A')")
+        Ui.Sql("insert into renyuanzu (name, baohanrenyuan) values ('G1', '@@'), ('G2', '@@1@@'), ('G3', '@@'), ('G4', '@@')")
+        Ui.Sql("insert into paichutiaojian (renyuanidid, xuandingrenyuanzu) values ('@4@', 1), ('@2@', 0)")
+        Ui.Open("Formrenyuanzu", Sub(f)
                                   Dim zu = CType(f, Formrenyuanzu)
                                   Delete(f, 0, 2)
                                   zu.DataGridView1.CurrentCell = zu.DataGridView1.Rows(1).Cells(1)
@@ -198,38 +141,44 @@ Public Class PeopleTests
     Public Sub RegistrationKeepsTheKeyAndTheNextStartStillRefusesAWrongOne()
         Ui.Fresh()
         WindowsApplication1.My.MySettings.Default.paibansor = "sorry"
-        Ui.WhenShown("Formzhuce", Later(Sub(f)
+        Ui.WhenShown("Formzhuce", Sub(f)
                                             Dim zc = CType(f, Formzhuce)
                                             Assert.Equal(macode, zc.TextBox1.Text)
                                             Assert.NotEmpty(macode)
                                             zc.TextBox2.Text = "ABCD1234"
                                             zc.Button1.PerformClick()
-                                        End Sub))
-        Open("Formry", Sub(f) Assert.False(Ui.Forms.Form1.MenuStrip1.Enabled))
+                                        End Sub)
+        Ui.Open("Formry", Sub(f) Assert.False(Ui.Forms.Form1.MenuStrip1.Enabled))
         Assert.Equal({"注册码已保存，重启软件后生效。"}, Ui.Messages.ToArray())
 
         Ui.Run(Sub() Ui.Forms.Form1.Close())
         WindowsApplication1.My.MySettings.Default.Reload()
         Assert.Equal("ABCD1234", WindowsApplication1.My.MySettings.Default.paibanpai)
         Dim shown = False
-        Ui.WhenShown("Formzhuce", Later(Sub(f) shown = True))
-        Open("Formry", Sub(f) Assert.True(shiyong))
+        Ui.WhenShown("Formzhuce", Sub(f)
+                                     shown = True
+                                     f.Close()
+                                 End Sub)
+        Ui.Open("Formry", Sub(f) Assert.True(shiyong))
         Assert.True(shown)
     End Sub
 
     <Fact>
     Public Sub TrimmingFromTheRegistrationDialogSavesTheShorterList()
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
+        Ui.Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
         WindowsApplication1.My.MySettings.Default.paibansor = "sorry"
-        Ui.WhenShown("Formzhuce", Later(Sub(f) CType(f, Formzhuce).Button2.PerformClick()))
-        Ui.WhenShown("Formry_zhuce", Later(Sub(f)
+        Ui.WhenShown("Formzhuce", Sub(f)
+                                     CType(f, Formzhuce).Button2.PerformClick()
+                                     f.Close()
+                                 End Sub)
+        Ui.WhenShown("Formry_zhuce", Sub(f)
                                                Delete(f, 0, 2)
                                                Add(f, "D")
                                                Click(f, "Button1")
                                                Click(f, "Button4")
-                                           End Sub))
-        Open("Formry", Sub(f) Return)
+                                           End Sub)
+        Ui.Open("Formry", Sub(f) Return)
         Assert.Equal({"B", "D"}, Column("select name from jibenxinxi order by idid"))
         Assert.Equal(2, WindowsApplication1.My.MySettings.Default.renshu)
         Assert.Equal({"确定删除选定人员吗？", "裁减成功，请重启软件正常使用。"}, Ui.Messages.ToArray())
@@ -245,8 +194,8 @@ Public Class PeopleTests
     <InlineData("Formry_zhuce", "Zhang", "姓名中有重复项，请检查！")>
     Public Sub SavingPeopleRefusesBadNames(ByVal screen As String, ByVal name As String, ByVal message As String)
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values ('Zhang')")
-        Open(screen, Sub(f)
+        Ui.Sql("insert into jibenxinxi (name) values ('Zhang')")
+        Ui.Open(screen, Sub(f)
                          Add(f, name)
                          Click(f, "Button1")
                          Assert.Equal({"Zhang"}, Column("select name from jibenxinxi"))
@@ -259,9 +208,9 @@ Public Class PeopleTests
     <InlineData("G1", "组名中有重复项，请检查！")>
     Public Sub SavingGroupsRefusesBadNamesAndKeepsTheRules(ByVal name As String, ByVal message As String)
         Ui.Fresh()
-        Sql("insert into renyuanzu (name, baohanrenyuan) values ('G1', '@@'), ('G2', '@@')",
-            "insert into paichutiaojian (renyuanidid, xuandingrenyuanzu) values ('@1@', 1)")
-        Open("Formrenyuanzu", Sub(f)
+        Ui.Sql("insert into renyuanzu (name, baohanrenyuan) values ('G1', '@@'), ('G2', '@@')")
+        Ui.Sql("insert into paichutiaojian (renyuanidid, xuandingrenyuanzu) values ('@1@', 1)")
+        Ui.Open("Formrenyuanzu", Sub(f)
                                   Dim zu = CType(f, Formrenyuanzu)
                                   zu.DataGridView1.CurrentCell = zu.DataGridView1.Rows(0).Cells(1)
                                   zu.Button6.PerformClick()

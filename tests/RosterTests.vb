@@ -1,44 +1,29 @@
-Imports Mono.Data.Sqlite
 Imports NPOI.HSSF.UserModel
 
 Public Class RosterTests
 
-    ' Rows for the program's tables, entered as the other screens store them.
-    Private Shared Sub Enter(ByVal sql As String, ByVal ParamArray values() As Object)
-        Using con As New SqliteConnection("Data Source=" & Ui.Database)
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    cmd.Parameters.Add(New SqliteParameter(DbType.Object, v))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     Private Shared Sub People(ByVal ParamArray names() As String)
         For Each n In names
-            Enter("insert into jibenxinxi (name) values (?)", n)
+            Ui.Sql("insert into jibenxinxi (name) values (?)", n)
         Next
     End Sub
 
     ' A shift with a report column (bancimap) of its own name in lower case.
     Private Shared Sub Shift(ByVal name As String, ByVal renshu As Integer, ByVal start As String, ByVal finish As String, Optional ByVal ciri As Boolean = False)
-        Enter("insert into bancimap (name) values (?)", name.ToLower())
-        Enter("insert into banci (name, bancimapname, renshu, qishishijian, zhongzhishijian, ciri) values (?, ?, ?, ?, ?, ?)", name, name.ToLower(), renshu, start, finish, ciri)
+        Ui.Sql("insert into bancimap (name) values (?)", name.ToLower())
+        Ui.Sql("insert into banci (name, bancimapname, renshu, qishishijian, zhongzhishijian, ciri) values (?, ?, ?, ?, ?, ?)", name, name.ToLower(), renshu, start, finish, ciri)
     End Sub
 
     ' Dates from 2024-01-01 (a Monday) on.
     Private Shared Sub Days(ByVal count As Integer)
         For i = 0 To count - 1
-            Enter("insert into riqileixing (riqi) values (?)", New Date(2024, 1, 1).AddDays(i).ToString("yyyy-MM-dd HH:mm:ss"))
+            Ui.Sql("insert into riqileixing (riqi) values (?)", New Date(2024, 1, 1).AddDays(i).ToString("yyyy-MM-dd HH:mm:ss"))
         Next
     End Sub
 
     ' A rule over all dates for one person (or, with group, a people group) and one shift.
     Private Shared Sub Rule(ByVal who As String, ByVal id As Integer, ByVal paizai As String, ByVal shift As String, ByVal shiftid As Integer, Optional ByVal group As Boolean = False)
-        Enter("insert into paichutiaojian (renyuan, paizai, riqi, banci, renyuanidid, riqiidid, banciidid, xuandingrenyuanzu) values (?, ?, '@所有日期@', ?, ?, '@所有日期@', ?, ?)", who, paizai, shift, "@" & id & "@", "@" & shiftid & "@", group)
+        Ui.Sql("insert into paichutiaojian (renyuan, paizai, riqi, banci, renyuanidid, riqiidid, banciidid, xuandingrenyuanzu) values (?, ?, '@所有日期@', ?, ?, '@所有日期@', ?, ?)", who, paizai, shift, "@" & id & "@", "@" & shiftid & "@", group)
     End Sub
 
     ' A, B and C; Early (two people) and Late (one); two days.
@@ -56,24 +41,12 @@ Public Class RosterTests
         People("A", "B")
         Shift("Day", 1, "08:00", "12:00")
         Shift("Night", 1, "20:00", "08:00", True)
-        Enter("update banci set qianju = 1 where name = 'Night'")
+        Ui.Sql("update banci set qianju = 1 where name = 'Night'")
         Days(2)
     End Sub
 
-    ' Opens the window from the main menu, runs the job in it and closes it.
-    Private Shared Sub Open(ByVal item As String, ByVal job As Action(Of Form))
-        Ui.WhenShown(item, Sub(f)
-                               job(f)
-                               f.Close()
-                           End Sub)
-        Ui.Run(Sub()
-                   Ui.Forms.Form1.Show()
-                   CType(Ui.Forms.Form1.MenuStrip1.Items(item & "ToolStripMenuItem"), ToolStripMenuItem).PerformClick()
-               End Sub)
-    End Sub
-
     Private Shared Sub Paiban(ByVal job As Action(Of Formpaiban))
-        Open("Formpaiban", Sub(f) job(CType(f, Formpaiban)))
+        Ui.Open("Formpaiban", Sub(f) job(CType(f, Formpaiban)))
     End Sub
 
     ' Who works which shift on which day, as "01-01 Early A" (read before closing 生成排班, which
@@ -118,7 +91,7 @@ Public Class RosterTests
         Shift("Early", 2, "08:00", "12:00")
         Shift("Late", 1, "14:00", "18:00")
         Days(3)
-        Enter("insert into renyuanzu (name, baohanrenyuan) values ('CD', '@@3@@4@@')")
+        Ui.Sql("insert into renyuanzu (name, baohanrenyuan) values ('CD', '@@3@@4@@')")
         Rule("A", 1, "不排在", "Late", 2)
         Rule("B", 2, "限排在", "Late", 2)
         Rule("CD", 1, "不排在", "Early", 1, True)
@@ -166,8 +139,8 @@ Public Class RosterTests
     <Fact>
     Public Sub HandRosterIsKeptAsADraftAndMadeIntoTheReport()
         SmallTeam()
-        Enter("insert into riqizu (riqizumingcheng, baohanriqi) values ('Mon', '@@2024-01-01@@')")
-        Enter("update banci set fenbu = 'Mon', biaoti = '1' where name = 'Late'")
+        Ui.Sql("insert into riqizu (riqizumingcheng, baohanriqi) values ('Mon', '@@2024-01-01@@')")
+        Ui.Sql("update banci set fenbu = 'Mon', biaoti = '1' where name = 'Late'")
         Paiban(Sub(f)
                    f.TabControl1.SelectedIndex = 1
                    f.Button14.PerformClick()
@@ -212,11 +185,11 @@ Public Class RosterTests
     <Fact>
     Public Sub CountsPerShiftAfterEitherRosterAndTheirExport()
         SmallTeam()
-        Enter("update banci set kaishimiaoxu = 1 where name = 'Late'")
+        Ui.Sql("update banci set kaishimiaoxu = 1 where name = 'Late'")
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "roster-counts.xls")
         IO.File.Delete(file)
         Paiban(Sub(f) f.Button8.PerformClick())
-        Open("Formbanshu", Sub(f)
+        Ui.Open("Formbanshu", Sub(f)
                                Dim b = CType(f, Formbanshu)
                                Assert.Equal({"A,0,2", "B,2,0", "C,2,0"}, Shown(b.DataGridView1))
                                Assert.Equal({"A,0,2", "B,2,0", "C,2,0"}, Shown(b.DataGridView2))
@@ -235,7 +208,7 @@ Public Class RosterTests
                    Next
                    f.Button12.PerformClick()
                End Sub)
-        Open("Formbanshu", Sub(f) Assert.Equal({"A,1,1", "B,1,1", "C,2,0"}, Shown(CType(f, Formbanshu).DataGridView1)))
+        Ui.Open("Formbanshu", Sub(f) Assert.Equal({"A,1,1", "B,1,1", "C,2,0"}, Shown(CType(f, Formbanshu).DataGridView1)))
     End Sub
 
     <Fact>
@@ -267,7 +240,7 @@ Public Class RosterTests
                    f.Button8.PerformClick()
                    got.Add(Picks())
                End Sub)
-        Enter("update banci set houju = 8 where name = 'Night'")
+        Ui.Sql("update banci set houju = 8 where name = 'Night'")
         Paiban(Sub(f)
                    f.Button8.PerformClick()
                    got.Add(Picks())

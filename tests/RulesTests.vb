@@ -1,51 +1,24 @@
-Imports Mono.Data.Sqlite
-
 Public Class RulesTests
 
     ' Person A (1), group 甲组 (1), the date 2024-05-01 with date group 节日 (1), shift 早班 (1) and
     ' shift group 白班组 (1), then the given rules as (renyuan, paizai, banci, banciidid).
     Private Sub Setup(ByVal ParamArray rules As String()())
         Ui.Fresh()
-        Sql("insert into jibenxinxi (name) values (?)", "A")
-        Sql("insert into renyuanzu (name, baohanrenyuan) values (?, ?)", "甲组", "@@1@@")
-        Sql("insert into riqileixing (riqi) values (?)", "2024-05-01 00:00:00")
-        Sql("insert into riqizu (riqizumingcheng, baohanriqi) values (?, ?)", "节日", "@@2024-05-01@@")
-        Sql("insert into banci (name, qishishijian) values (?, ?)", "早班", "08:00")
-        Sql("insert into bancizu (bancizumingcheng, baohanbanci) values (?, ?)", "白班组", "@@1@@")
+        Ui.Sql("insert into jibenxinxi (name) values (?)", "A")
+        Ui.Sql("insert into renyuanzu (name, baohanrenyuan) values (?, ?)", "甲组", "@@1@@")
+        Ui.Sql("insert into riqileixing (riqi) values (?)", "2024-05-01 00:00:00")
+        Ui.Sql("insert into riqizu (riqizumingcheng, baohanriqi) values (?, ?)", "节日", "@@2024-05-01@@")
+        Ui.Sql("insert into banci (name, qishishijian) values (?, ?)", "早班", "08:00")
+        Ui.Sql("insert into bancizu (bancizumingcheng, baohanbanci) values (?, ?)", "白班组", "@@1@@")
         For Each r In rules
-            Sql("insert into paichutiaojian (renyuan, paizai, riqi, banci, renyuanidid, riqiidid, banciidid) values (?, ?, ?, ?, ?, ?, ?)",
+            Ui.Sql("insert into paichutiaojian (renyuan, paizai, riqi, banci, renyuanidid, riqiidid, banciidid) values (?, ?, ?, ?, ?, ?, ?)",
                 r(0), r(1), "2024-05-01", r(2), "@1@", "@2024-05-01@", r(3))
         Next
     End Sub
 
-    Private Sub Sql(ByVal text As String, ByVal ParamArray values As Object())
-        Using con As New SqliteConnection("Data Source=" & Ui.Database), cmd = con.CreateCommand()
-            con.Open()
-            cmd.CommandText = text
-            For Each v In values
-                cmd.Parameters.Add(New SqliteParameter With {.Value = v})
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    ' Opens 排班条件 from the main window and hands the screen to the action, which closes it. The action
-    ' runs after the handler has returned, so that the timer which answers message boxes is free.
+    ' Opens 排班条件 from the main window and hands the screen to the action.
     Private Sub OpenRules(ByVal action As Action(Of WindowsApplication1.Formrule))
-        Dim failure As Exception = Nothing
-        Ui.WhenShown("Formrule", Sub(f) f.BeginInvoke(Sub()
-                                                          Try
-                                                              action(CType(f, WindowsApplication1.Formrule))
-                                                          Catch ex As Exception
-                                                              failure = ex
-                                                              f.Close()
-                                                          End Try
-                                                      End Sub))
-        Ui.Run(Sub()
-                   Ui.Forms.Form1.Show()
-                   Ui.Forms.Form1.FormruleToolStripMenuItem.PerformClick()
-               End Sub)
-        If failure IsNot Nothing Then Throw failure
+        Ui.Open("Formrule", Sub(f) action(CType(f, WindowsApplication1.Formrule)))
     End Sub
 
     Private Function Rules() As String()

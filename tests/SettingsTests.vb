@@ -1,30 +1,9 @@
 Public Class SettingsTests
 
-    ' Opens a screen from the main window's menu and drives it. The driving runs from the screen's
-    ' own message loop, not inside the harness's timer tick, so that the message boxes and dialogs
-    ' it opens are answered (the tick does not run again while a handler is still running).
-    Private Sub Open(ByVal item As String, ByVal name As String, ByVal drive As Action(Of Form))
-        Dim failure As Exception = Nothing
-        Ui.WhenShown(name, Sub(f) f.BeginInvoke(Sub()
-                                                     Try
-                                                         drive(f)
-                                                     Catch ex As Exception
-                                                         failure = ex
-                                                     End Try
-                                                     If Not f.IsDisposed Then f.Close()
-                                                 End Sub))
-        Ui.Run(Sub()
-                   Ui.Forms.Form1.Show()
-                   CType(Ui.Forms.Form1.MenuStrip1.Items(item), ToolStripMenuItem).PerformClick()
-               End Sub)
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-    End Sub
-
     <Fact>
     Public Sub KeptPeriodAndSettingsAreWrittenAndShownAgain()
         Ui.Fresh()
-        Open("FormsettingsToolStripMenuItem", "Formsettings",
-             Sub(f)
+        Ui.Open("Formsettings", Sub(f)
                  Dim s = CType(f, Formsettings)
                  s.DateTimePicker1.Value = #3/30/2010#
                  s.DateTimePicker2.Value = #4/2/2010#
@@ -43,8 +22,7 @@ Public Class SettingsTests
         kept.Reload()
         Assert.Equal({"2010-03-30", "2010-04-02", "仅日期", "人员", "定制", "21034", "1", "abc"},
                      {kept.startdate.ToString("yyyy-MM-dd"), kept.enddate.ToString("yyyy-MM-dd"), kept.riqigeshi, kept.zongzuobiao, kept.paiban_point, kept.dingzhi, kept.suiji, kept.password})
-        Open("FormsettingsToolStripMenuItem", "Formsettings",
-             Sub(f)
+        Ui.Open("Formsettings", Sub(f)
                  Dim s = CType(f, Formsettings)
                  Assert.Equal({"2010-03-30", "2010-04-02", "仅日期", "人员", "定制", "21034", "是", "abc"},
                               {s.DateTimePicker1.Value.ToString("yyyy-MM-dd"), s.DateTimePicker2.Value.ToString("yyyy-MM-dd"), s.ComboBox1.Text, s.ComboBox2.Text, s.ComboBox3.Text, s.TextBox1.Text, s.ComboBox4.Text, s.TextBox2.Text})
@@ -55,8 +33,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub PeriodEndingBeforeItsStartIsRefused()
         Ui.Fresh()
-        Open("FormsettingsToolStripMenuItem", "Formsettings",
-             Sub(f)
+        Ui.Open("Formsettings", Sub(f)
                  Dim s = CType(f, Formsettings)
                  s.DateTimePicker1.Value = #4/2/2010#
                  s.DateTimePicker2.Value = #3/30/2010#
@@ -73,8 +50,7 @@ Public Class SettingsTests
     Public Sub ShiftTickedIn指定班次IsShownInSettings()
         Ui.Fresh()
         Ui.Query("insert into banci (name) values ('A'); insert into banci (name) values ('B')")
-        Open("FormsettingsToolStripMenuItem", "Formsettings",
-             Sub(f)
+        Ui.Open("Formsettings", Sub(f)
                  Dim s = CType(f, Formsettings)
                  Dim shown As Boolean() = Nothing
                  Ui.WhenShown("Formjiangebanci",
@@ -97,8 +73,7 @@ Public Class SettingsTests
     Public Sub DateGroupKeepsItsTickedDates()
         Ui.Fresh()
         Ui.Query("insert into riqileixing (riqi) values ('2010-03-30 00:00:00'), ('2010-03-31 00:00:00'), ('2010-04-01 00:00:00')")
-        Open("FormriqizuToolStripMenuItem", "Formriqizu",
-             Sub(f)
+        Ui.Open("Formriqizu", Sub(f)
                  Dim r = CType(f, Formriqizu)
                  r.Button2.PerformClick()
                  CType(r.zubs.Current, DataRowView)("riqizumingcheng") = "周末"
@@ -116,8 +91,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub DateGroupsWithBlankOrRepeatedNamesAreNotSaved()
         Ui.Fresh()
-        Open("FormriqizuToolStripMenuItem", "Formriqizu",
-             Sub(f)
+        Ui.Open("Formriqizu", Sub(f)
                  Dim r = CType(f, Formriqizu)
                  r.Button2.PerformClick()
                  r.Button1.PerformClick()

@@ -106,6 +106,45 @@ Public Module Ui
         waiting.Enqueue(New KeyValuePair(Of String, Action(Of Form))(name, handler))
     End Sub
 
+    ' A window is handed over once it is on top (its Load may have opened another) and is not
+    ' inside its Shown handler (where DoEvents lets the timer run).
+    Private Function Ready(ByVal f As Form) As Boolean
+        If Application.OpenForms.Cast(Of Form).Last(Function(o) o.Visible) IsNot f Then Return False
+        Return Not New StackTrace().GetFrames().Any(Function(frame) frame.GetMethod().Name = "OnShown")
+    End Function
+
+    ' Rows for the program's tables, entered with parameters as the screens store them.
+    Public Sub Sql(ByVal statement As String, ByVal ParamArray values() As Object)
+        Using con As New SqliteConnection("Data Source=" & Database)
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = statement
+                For Each v In values
+                    cmd.Parameters.Add(New SqliteParameter(DbType.Object, v))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ' Opens a screen as the main window's menu does (a dialog that only another screen opens, such
+    ' as Formry_zhuce, directly), hands it to the job and closes it.
+    Public Sub Open(ByVal screen As String, ByVal job As Action(Of Form))
+        WhenShown(screen, Sub(f)
+                              job(f)
+                              If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                          End Sub)
+        Run(Sub()
+                Forms.Form1.Show()
+                Dim item = Forms.Form1.MenuStrip1.Items(screen & "ToolStripMenuItem")
+                If item Is Nothing Then
+                    CType(Forms.GetType().GetProperty(screen).GetValue(Forms), Form).ShowDialog()
+                Else
+                    item.PerformClick()
+                End If
+            End Sub)
+    End Sub
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f Is pump OrElse Not f.Visible OrElse seen.Contains(f) Then Continue For
@@ -117,7 +156,7 @@ Public Module Ui
                 Dim pick = buttons.FirstOrDefault(Function(b) b.DialogResult = Answer)
                 If pick Is Nothing Then pick = buttons.First()
                 pick.PerformClick()
-            ElseIf waiting.Count > 0 AndAlso f.Modal AndAlso f.Name = waiting.Peek().Key Then
+            ElseIf waiting.Count > 0 AndAlso f.Modal AndAlso f.Name = waiting.Peek().Key AndAlso Ready(f) Then
                 seen.Add(f)
                 Dim handler = waiting.Dequeue().Value
                 pump.BeginInvoke(New MethodInvoker(Sub()
