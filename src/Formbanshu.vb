@@ -15,6 +15,11 @@ Public Class Formbanshu
     Public adapter1 As New System.Data.OleDb.OleDbDataAdapter
     Public bsreport6 As New BindingSource
     Public bsreport7 As New BindingSource
+    ' Each opening starts from a new window: the closed one would keep the other mode's grid
+    ' columns and data member.
+    Private Sub Formbanshu_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Me.Dispose()
+    End Sub
     Private Sub Formbanshu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.RiqileixingTableAdapter.Fill(Me.PaibanDataSet.riqileixing)
         Me.JibenxinxiTableAdapter.Fill(Me.PaibanDataSet.jibenxinxi)
@@ -135,6 +140,8 @@ Public Class Formbanshu
 
             adapter1.Update(dataset, "report7")
 
+            DataGridView1.BindingContext = New BindingContext ' Mono shows an empty extra row per added row until it binds again.
+            DataGridView2.BindingContext = New BindingContext
             DataGridView1.Columns(0).Visible = False
             DataGridView2.Columns(0).Visible = False
             ' Both grids share the same location and size. Checking RadioButton1 fires its
@@ -190,6 +197,7 @@ Public Class Formbanshu
             DataGridView1.DataMember = "lxbs"
             ' The generated colN columns are replaced by columns headed with shift names.
             ' DataPropertyName still binds each one to its colN field.
+            DataGridView1.AutoGenerateColumns = False ' Mono would generate them again when it binds.
             DataGridView1.Columns.Clear()
 
             DataGridView1.Columns.Add("人员", "人员")
@@ -202,6 +210,7 @@ Public Class Formbanshu
                 DataGridView1.Columns("col" & dr.Row("idid")).DataPropertyName = "col" & dr.Row("idid")
                 bsbanci.MoveNext()
             Next
+            DataGridView1.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
             str = "select jibenxinxi.name ,"
             If bsmap.Count = 0 Then Return
             bsmap.MoveFirst()
@@ -237,6 +246,7 @@ Public Class Formbanshu
             con.Close()
             DataGridView2.DataSource = dsmap
             DataGridView2.DataMember = "lxbsmap"
+            DataGridView2.AutoGenerateColumns = False ' Mono would generate them again when it binds.
             DataGridView2.Columns.Clear()
 
             DataGridView2.Columns.Add("人员", "人员")
@@ -249,6 +259,7 @@ Public Class Formbanshu
                 DataGridView2.Columns("colmap" & dr.Row("idid")).DataPropertyName = "colmap" & dr.Row("idid")
                 bsmap.MoveNext()
             Next
+            DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
             RadioButton1.Checked = True
         End If
     End Sub
@@ -284,8 +295,8 @@ Public Class Formbanshu
                 If sf2.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                 If My.Computer.FileSystem.FileExists(sf2.FileName) Then
                     ' SELECT INTO an Excel target fails if the sheet already exists, so the old
-                    ' file is sent to the Recycle Bin first.
-                    My.Computer.FileSystem.DeleteFile(sf2.FileName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                    ' file is deleted first.
+                    My.Computer.FileSystem.DeleteFile(sf2.FileName)
                 End If
 
                 Dim strcol As String = ""
@@ -334,7 +345,7 @@ Public Class Formbanshu
                 cmd2.CommandType = CommandType.Text
                 If sf2.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                 If My.Computer.FileSystem.FileExists(sf2.FileName) Then
-                    My.Computer.FileSystem.DeleteFile(sf2.FileName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                    My.Computer.FileSystem.DeleteFile(sf2.FileName)
                 End If
 
                 Dim strcol As String = ""

@@ -118,7 +118,7 @@ Partial Public Class Formpaiban
         cmd.ExecuteNonQuery()
         con.Close()
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\temp.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\temp.mdb")
         End If
 
         ' CompactDatabase writes a new file and fails if the target already exists, so temp.mdb is
@@ -129,7 +129,7 @@ Partial Public Class Formpaiban
 
         ' The compacted copy replaces StartupPath\paiban.mdb, so con must point at that same file.
         ' Otherwise a different database would overwrite it.
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\paiban.mdb", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath + "\temp.mdb", Application.StartupPath + "\paiban.mdb")
         '添加 列 ＝ banci
 
@@ -278,10 +278,10 @@ Partial Public Class Formpaiban
                         ' with no separator.
                         bancirow.Row.Item("coltemp" & renyuanrow.Row.Item("idid")) = bancirow.Row.Item("coltemp" & renyuanrow.Row.Item("idid")) _
                                 & banci.Trim
-                        ' Counts per person and map entry, and per person and shift, indexed by
-                        ' the current binding positions.
+                        ' Counts per person and map entry, and per person and shift; the shift is
+                        ' indexed in idid order, the order Formbanshu reads the counts in.
                         bs_map(bsrenyuan.Position, bsmap.Position) += 1
-                        Module1.bs_banci(bsrenyuan.Position, bsbanci.Position) += 1
+                        Module1.bs_banci(bsrenyuan.Position, PaibanDataSet.banci.Rows.IndexOf(bancirow2.Row)) += 1
                         renyuanrow.Row.Item("worktime") = renyuanrow.Row.Item("worktime") + banciworktime(bsbanci.Position)
                         renyuanrow.Row.Item("zhibancishu") = renyuanrow.Row.Item("zhibancishu") + 1
 
@@ -362,6 +362,7 @@ Partial Public Class Formpaiban
         Next
         DataGridView1.Columns.Add("休息", "休息")
         DataGridView1.Columns("休息").DataPropertyName = "休息"
+        DataGridView1.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
         If My.Settings.riqigeshi = "日期和星期" Then
             DataGridView1.Columns("riqi").DefaultCellStyle.Format = "yyyy-MM-dd dddd"
@@ -392,6 +393,7 @@ Partial Public Class Formpaiban
             bsrenyuan.MoveNext()
             Application.DoEvents()
         Next
+        DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
         If My.Settings.riqigeshi = "日期和星期" Then
             DataGridView2.Columns("riqi").DefaultCellStyle.Format = "yyyy-MM-dd dddd"

@@ -28,7 +28,8 @@ Partial Public Class Formpaiban
         Dim temp As String = ""
         Dim temp1 As TimeSpan
         Dim worktime As Single
-        ' Per-person counters, indexed by bsrenyuan position against bsbanci and bsmap positions.
+        ' Per-person counters, indexed by bsrenyuan position against the shift's idid order and
+        ' bsmap position.
         ' They are sized fresh on every run because both lists can change length between runs.
         ReDim bs_banci(bsrenyuan.Count - 1, bsbanci.Count - 1)
         ReDim bs_map(bsrenyuan.Count - 1, bsmap.Count - 1)
@@ -111,10 +112,10 @@ Partial Public Class Formpaiban
         cmod.ExecuteNonQuery()
         con.Close()
 
-        ' CompactDatabase fails if the target file already exists, so any leftover temp.mdb goes
-        ' to the recycle bin first.
+        ' CompactDatabase fails if the target file already exists, so any leftover temp.mdb is
+        ' deleted first.
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.mdb") Then
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb")
         End If
         ' Compaction needs the connection closed, which it is at this point. Jet keeps counting
         ' dropped columns toward its per-table field limit until the file is compacted, so
@@ -122,7 +123,7 @@ Partial Public Class Formpaiban
         JRO.CompactDatabase(con.ConnectionString, ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb"))
         ' The compacted copy replaces paiban.mdb under the same name, so later opens of the
         ' connection see the compacted file.
-        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
         My.Computer.FileSystem.MoveFile(Application.StartupPath & "\temp.mdb", Application.StartupPath & "\paiban.mdb")
 
 
@@ -277,7 +278,7 @@ Partial Public Class Formpaiban
                         ' first date (i = 1) goes to column index 2.
                         dr_bs_rq_renyuan.Row(i + 1) = dr_bs_rq_renyuan.Row(i + 1) & " " & dr1.Row("name").ToString.Trim
                         bs_map(bsrenyuan.Position, bsmap.Position) = bs_map(bsrenyuan.Position, bsmap.Position) + 1
-                        bs_banci(bsrenyuan.Position, bsbanci.Position) = bs_banci(bsrenyuan.Position, bsbanci.Position) + 1
+                        bs_banci(bsrenyuan.Position, PaibanDataSet.banci.Rows.IndexOf(dr1.Row)) += 1
                         dr3.Row("worktime") = dr3.Row("worktime") + arr_obj(bsbanci.Position)
                         dr3.Row("zhibancishu") = dr3.Row("zhibancishu") + 1
                         dr3.Row("julixiangliang") = dr3.Row("julixiangliang") + dr1.Row("xinshui")
@@ -353,6 +354,7 @@ Partial Public Class Formpaiban
         Next
         DataGridView1.Columns.Add("休息", "休息")
         DataGridView1.Columns("休息").DataPropertyName = "休息"
+        DataGridView1.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
 
         If My.Settings.riqigeshi = "日期和星期" Then
             DataGridView1.Columns("riqi").DefaultCellStyle.Format = "yyyy-MM-dd dddd"
@@ -391,6 +393,7 @@ Partial Public Class Formpaiban
             bsriqi.MoveNext()
             DoEvents()
         Next
+        DataGridView2.BindingContext = New BindingContext ' Mono maps columns to fields only when it binds.
         GroupBox1.Visible = True
         ProgressBar1.Visible = False
         DataGridView1.Visible = True
