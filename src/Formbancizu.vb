@@ -42,6 +42,8 @@ Partial Public Class Formbancizu
             Next
             zubs.MoveNext()
         Next
+        ' Under Mono the grid raises no RowsAdded for bound rows, so the numbers are set here.
+        RedoSerialNo()
     End Sub
 
     Private Sub Formbancizu_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -258,6 +260,7 @@ Partial Public Class Formbancizu
         ' Under Mono a row from AddNew() reaches the grid twice, leaving an empty row; Rows.Add once.
         PaibanDataSet.bancizu.Rows.Add(PaibanDataSet.bancizu.NewRow())
         zubs.MoveLast()
+        RedoSerialNo()
         ' Moving stays off until the next save, so swaps only involve groups that have been
         ' written.
         Button5.Enabled = False

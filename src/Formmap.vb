@@ -12,6 +12,8 @@ Public Class Formmap
         ' The ComboBox is placed inside DataGridView1 so the cell rectangle from
         ' GetCellDisplayRectangle can be used directly as its location.
         Me.DataGridView1.Controls.Add(ComboBox1)
+        ' Under Mono the grid raises no RowsAdded for bound rows, so the numbers are set here too.
+        RedoSerialNo()
     End Sub
     Private Sub RedoSerialNo()
         'Do this after adding, removing, sorting, etc.
@@ -38,6 +40,7 @@ Public Class Formmap
         ' Under Mono a row from AddNew() reaches the grid twice, leaving an empty row; Rows.Add once.
         PaibanDataSet.bancimap.Rows.Add(PaibanDataSet.bancimap.NewRow())
         bsmap.MoveLast()
+        RedoSerialNo()
         Dim dv As DataRowView = bsmap.Current
         dv.Row("yiju2") = True
         dv.Row("tbzx") = "没有限定"
@@ -219,7 +222,7 @@ Public Class Formmap
         Me.BancimapTableAdapter.Fill(Me.PaibanDataSet.bancimap)
         Me.BanciTableAdapter.Update(Me.PaibanDataSet.banci)
         Me.BanciTableAdapter.Fill(Me.PaibanDataSet.banci)
-
+        RedoSerialNo()
 
 
     End Sub
