@@ -1,53 +1,9 @@
-Imports Mono.Data.Sqlite
-
 ' 班次设置, 班次映射 and 班次组, opened as Form1 opens them.
 Public Class ShiftsTests
-
-    Private Sub Sql(ByVal ParamArray statements() As String)
-        Using con As New SqliteConnection("Data Source=" & Ui.Database)
-            con.Open()
-            For Each s In statements
-                Using cmd = con.CreateCommand()
-                    cmd.CommandText = s
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-    End Sub
 
     Private Function Rows(ByVal sql As String) As String()
         Return Ui.Query(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
     End Function
-
-    ' Mono's timers do not tick again inside their own handler, so Ui could not answer the message
-    ' boxes a WhenShown handler raises: the screen is driven from a timer of its own, then closed.
-    Private Function Later(ByVal drive As Action(Of Form)) As Action(Of Form)
-        Return Sub(f)
-                   Dim t As New Timer With {.Interval = 1}
-                   AddHandler t.Tick, Sub()
-                                          t.Stop()
-                                          Try
-                                              drive(f)
-                                          Catch ex As Exception
-                                              failure = ex
-                                          End Try
-                                          If Not f.IsDisposed AndAlso f.Visible Then f.Close()
-                                      End Sub
-                   t.Start()
-               End Sub
-    End Function
-    Private failure As Exception
-
-    ' Opens 班次设置 or 班次组 from Form1's menu and drives it.
-    Private Sub Open(ByVal screen As String, ByVal drive As Action(Of Form))
-        failure = Nothing
-        Ui.WhenShown(screen, Later(drive))
-        Ui.Run(Sub()
-                   Ui.Forms.Form1.Show()
-                   If screen = "Formbanci" Then Ui.Forms.Form1.FormbanciToolStripMenuItem.PerformClick() Else Ui.Forms.Form1.FormbancizuToolStripMenuItem.PerformClick()
-               End Sub)
-        If failure IsNot Nothing Then Throw New Exception(failure.ToString())
-    End Sub
 
     ' Types into a grid cell as a user would, through the cell's editor.
     Private Sub Type(ByVal g As DataGridView, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
@@ -79,24 +35,28 @@ Public Class ShiftsTests
     End Sub
 
     <Fact>
-    Public Sub ShiftsAreAddedAndSavedWithTheirTimes()
+    Public Sub AddedShiftsAreSavedWithTheirTimesAndDateGroup()
         Ui.Fresh()
-        Open("Formbanci", Sub(f)
-                              Dim b As Formbanci = f
+        Ui.Sql("insert into riqizu (riqizumingcheng, baohanriqi) values ('Weekend', '@@2020-01-04@@2020-01-05@@')")
+        Ui.Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f, g = b.DataGridView1
                               AddShift(b, "Day", "08:00", "16:30")
                               AddShift(b, "Night", "22:00", "06:00")
+                              g.CurrentCell = g(4, 1)
+                              b.ComboBox1.SelectedItem = "Weekend"
+                              g.CurrentCell = g(0, 1)
                               b.Button1.PerformClick()
                           End Sub)
-        Assert.Equal({"Day|08:00|16:30|False|2", "Night|22:00|06:00|True|2"}, Rows("select name, qishishijian, zhongzhishijian, ciri, renshu from banci"))
+        Assert.Equal({"Day|08:00|16:30|False|2|@所有日期@|@所有日期@", "Night|22:00|06:00|True|2|Weekend|1"}, Rows("select name, qishishijian, zhongzhishijian, ciri, renshu, fenbu, biaoti from banci"))
         Assert.Equal({"您的目前班次起始时间大于结束时间，系统认定结束时间为第二天，因此自动勾选跨日。"}, Ui.Messages.ToArray())
     End Sub
 
     <Fact>
     Public Sub MovedShiftKeepsItsOwnValuesAndItsMark()
         Ui.Fresh()
-        Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, houju, jiange) values ('A', '08:00', '16:00', 1, 0, 0), ('B', '22:00', '06:00', 3, 12, 1)",
-            "insert into bancizu (bancizumingcheng, baohanbanci) values ('G', '@@2@@')")
-        Open("Formbanci", Sub(f)
+        Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, houju, jiange) values ('A', '08:00', '16:00', 1, 0, 0), ('B', '22:00', '06:00', 3, 12, 1)")
+        Ui.Sql("insert into bancizu (bancizumingcheng, baohanbanci) values ('G', '@@2@@')")
+        Ui.Open("Formbanci", Sub(f)
                               Dim b As Formbanci = f
                               b.DataGridView1.CurrentCell = b.DataGridView1(0, 1)
                               b.Button7.PerformClick()
@@ -108,8 +68,8 @@ Public Class ShiftsTests
     <Fact>
     Public Sub SelectedShiftsAreDeleted()
         Ui.Fresh()
-        Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu) values ('A', '08:00', '16:00', 1), ('B', '16:00', '23:00', 1), ('C', '23:00', '08:00', 1)")
-        Open("Formbanci", Sub(f)
+        Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu) values ('A', '08:00', '16:00', 1), ('B', '16:00', '23:00', 1), ('C', '23:00', '08:00', 1)")
+        Ui.Open("Formbanci", Sub(f)
                               Dim b As Formbanci = f
                               b.DataGridView1.Rows(0).Selected = True
                               b.DataGridView1.Rows(2).Selected = True
@@ -123,8 +83,8 @@ Public Class ShiftsTests
     <Fact>
     Public Sub MappingOnAssignsAReportShiftToEachShift()
         Ui.Fresh()
-        Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu) values ('A', '08:00', '16:00', 1), ('B', '16:00', '23:00', 1)")
-        Open("Formbanci", Sub(f)
+        Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu) values ('A', '08:00', '16:00', 1), ('B', '16:00', '23:00', 1)")
+        Ui.Open("Formbanci", Sub(f)
                               Dim b As Formbanci = f
                               b.TabControl1.SelectedTab = b.TabPage3
                               b.CheckBox1.Checked = True
@@ -151,9 +111,9 @@ Public Class ShiftsTests
     <Fact>
     Public Sub TickedShiftsAreSavedAsGroupMembers()
         Ui.Fresh()
-        Sql("insert into banci (name) values ('A'), ('B'), ('C')",
-            "insert into bancizu (bancizumingcheng, baohanbanci) values ('X', '@@'), ('Y', '@@')")
-        Open("Formbancizu", Sub(f)
+        Ui.Sql("insert into banci (name) values ('A'), ('B'), ('C')")
+        Ui.Sql("insert into bancizu (bancizumingcheng, baohanbanci) values ('X', '@@'), ('Y', '@@')")
+        Ui.Open("Formbancizu", Sub(f)
                                 Dim z As Formbancizu = f, g = z.DataGridView1
                                 g.Rows(0).Selected = True
                                 g.Rows(1).Selected = True
@@ -169,7 +129,7 @@ Public Class ShiftsTests
     <Fact>
     Public Sub SaveRefusesBlankCellsAndRepeatedNamesAndRenshuTakesOnlyWholeNumbers()
         Ui.Fresh()
-        Open("Formbanci", Sub(f)
+        Ui.Open("Formbanci", Sub(f)
                               Dim b As Formbanci = f, g = b.DataGridView1
                               AddShift(b, "A", "08:00", "16:00")
                               AddShift(b, "A", "16:00", "23:00")
