@@ -49,6 +49,8 @@ Public Class Formry
         Dim kicib() As Byte, kicie1 As String
         Dim sha As Security.Cryptography.SHA1CryptoServiceProvider
         Me.JibenxinxiTableAdapter.Fill(Me.PaibanDataSet.jibenxinxi)
+        ' Under Mono the grid raises no RowsAdded for bound rows, so the numbers are set after each fill and add.
+        RedoSerialNo()
         ididmapindex = -1
         op.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         sd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
@@ -200,6 +202,7 @@ Public Class Formry
 
         PaibanDataSet.AcceptChanges()
         JibenxinxiTableAdapter.Fill(PaibanDataSet.jibenxinxi)
+        RedoSerialNo()
         ' The stored person count is read by the licence check in Formry_Load (renshu <= 50).
         My.Settings.renshu = bs.Count
         My.Settings.Save()
@@ -243,6 +246,7 @@ Public Class Formry
         ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
         PaibanDataSet.jibenxinxi.Rows.Add(PaibanDataSet.jibenxinxi.NewRow())
         bs.MoveLast()
+        RedoSerialNo()
         Dim drow As paibanDataSet.jibenxinxiRow
         rowv = bs.Current
         drow = rowv.Row
@@ -589,6 +593,7 @@ Public Class Formry
         bs.EndEdit()
         JibenxinxiTableAdapter.Update(PaibanDataSet.jibenxinxi)
         JibenxinxiTableAdapter.Fill(PaibanDataSet.jibenxinxi)
+        RedoSerialNo()
     End Sub
 
     ''' <summary>

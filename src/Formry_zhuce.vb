@@ -9,6 +9,8 @@ Public Class Formry_zhuce
     Private Sub Formry_zhuce_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.JibenxinxiTableAdapter.Fill(Me.PaibanDataSet.jibenxinxi)
+        ' Under Mono the grid raises no RowsAdded for bound rows, so the numbers are set after each fill and add.
+        RedoSerialNo()
 
     End Sub
 
@@ -18,6 +20,7 @@ Public Class Formry_zhuce
         ' leaves an empty grid row with no data behind it; a row added to the table is announced once.
         PaibanDataSet.jibenxinxi.Rows.Add(PaibanDataSet.jibenxinxi.NewRow())
         bs.MoveLast()
+        RedoSerialNo()
         Dim drv As DataRowView = CType(bs.Current, DataRowView)
 
         ' bs.Current 是当前行的 DataRowView，drv.Row 是对应的数据行
@@ -108,6 +111,7 @@ Public Class Formry_zhuce
 
         '保存完再刷新显示，可保持顺序。
         Me.JibenxinxiTableAdapter.Fill(Me.PaibanDataSet.jibenxinxi)
+        RedoSerialNo()
 
 
         My.Settings.renshu = bs.Count

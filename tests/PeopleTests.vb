@@ -50,6 +50,7 @@ Public Class PeopleTests
                            Add(f, "Zhang")
                            Add(f, "Li")
                            CType(f, Formry).Button1.PerformClick()
+                           Assert.Equal({"1", "2"}, CType(f, Formry).DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(0).Value)).ToArray())
                        End Sub)
         Assert.Equal({"Zhang", "Li"}, Column("select name from jibenxinxi order by idid"))
         Assert.Equal(2, WindowsApplication1.My.MySettings.Default.renshu)
