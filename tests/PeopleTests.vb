@@ -3,18 +3,6 @@ Imports System.IO
 ' 人员设置, 人员组 and the registration dialog with 裁减人员, opened as Form1 and the licence check open them.
 Public Class PeopleTests
 
-    Private Function Column(ByVal sql As String) As String()
-        Return Ui.Query(sql).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
-    End Function
-
-    ' Answers the next file dialog with this file.
-    Private Sub Pick(ByVal file As String)
-        Ui.WhenShown("", Sub(d)
-                             d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                             CType(d.AcceptButton, Button).PerformClick()
-                         End Sub)
-    End Sub
-
     Private Sub Click(ByVal f As Form, ByVal button As String)
         CType(f.Controls.Find(button, True)(0), Button).PerformClick()
     End Sub
@@ -35,14 +23,6 @@ Public Class PeopleTests
         Click(f, "Button3")
     End Sub
 
-    Private Sub Press(ByVal grid As DataGridView, ByVal key As Keys, ByVal row As Integer, ByVal ParamArray cols() As Integer)
-        grid.ClearSelection()
-        For Each c In cols
-            grid.Rows(row).Cells(c).Selected = True
-        Next
-        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(key)})
-    End Sub
-
     <Fact>
     Public Sub AddedPeopleAreSavedOnTheFirstTrialRun()
         Ui.Fresh()
@@ -52,7 +32,7 @@ Public Class PeopleTests
                            CType(f, Formry).Button1.PerformClick()
                            Assert.Equal({"1", "2"}, CType(f, Formry).DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(0).Value)).ToArray())
                        End Sub)
-        Assert.Equal({"Zhang", "Li"}, Column("select name from jibenxinxi order by idid"))
+        Assert.Equal({"Zhang", "Li"}, Ui.Rows("select name from jibenxinxi order by idid"))
         Assert.Equal(2, WindowsApplication1.My.MySettings.Default.renshu)
         Assert.True(shiyong)
         Assert.True(File.Exists(Environment.SystemDirectory & "\paibancis.dll"))
@@ -64,7 +44,7 @@ Public Class PeopleTests
         Ui.Fresh()
         Ui.Sql("insert into jibenxinxi (name) values ('A'), ('B'), ('C')")
         Ui.Open("Formry", Sub(f) Delete(f, 0, 2))
-        Assert.Equal({"B"}, Column("select name from jibenxinxi"))
+        Assert.Equal({"B"}, Ui.Rows("select name from jibenxinxi"))
         Assert.Equal({"确定删除选定人员吗？"}, Ui.Messages.ToArray())
     End Sub
 
@@ -78,9 +58,9 @@ Public Class PeopleTests
                            Click(f, "Button6")
                            Click(f, "Button1")
                        End Sub)
-        Assert.Equal({"B", "A"}, Column("select name from jibenxinxi order by idid"))
-        Assert.Equal({"@@2@@"}, Column("select baohanrenyuan from renyuanzu"))
-        Assert.Equal({"@2@", "@1@"}, Column("select renyuanidid from paichutiaojian order by idid"))
+        Assert.Equal({"B", "A"}, Ui.Rows("select name from jibenxinxi order by idid"))
+        Assert.Equal({"@@2@@"}, Ui.Rows("select baohanrenyuan from renyuanzu"))
+        Assert.Equal({"@2@", "@1@"}, Ui.Rows("select renyuanidid from paichutiaojian order by idid"))
     End Sub
 
     <Fact>
@@ -90,12 +70,12 @@ Public Class PeopleTests
         File.WriteAllText(names, "Wang" & vbCrLf & "Zhao" & vbLf & "Qian" & vbLf)
         File.Delete(back)
         Ui.Open("Formry", Sub(f)
-                           Pick(names)
+                           Ui.ChooseFile(names)
                            CType(f, Formry).Button7.PerformClick()
-                           Pick(back)
+                           Ui.ChooseFile(back)
                            CType(f, Formry).Button8.PerformClick()
                        End Sub)
-        Assert.Equal({"Wang", "Zhao", "Qian"}, Column("select name from jibenxinxi order by idid"))
+        Assert.Equal({"Wang", "Zhao", "Qian"}, Ui.Rows("select name from jibenxinxi order by idid"))
         Assert.Equal("Wang" & vbCrLf & "Zhao" & vbCrLf & "Qian" & vbCrLf, File.ReadAllText(back))
     End Sub
 
@@ -107,8 +87,8 @@ Public Class PeopleTests
                                   Dim zu = CType(f, Formrenyuanzu), grid = zu.DataGridView1
                                   Add(f, "G1")
                                   Add(f, "G2")
-                                  Press(grid, Windows.Forms.Keys.Menu, 0, 2, 3, 4)
-                                  Press(grid, Windows.Forms.Keys.Space, 0, 3, 4)
+                                  Ui.Press(grid, Windows.Forms.Keys.Menu, 0, 2, 3, 4)
+                                  Ui.Press(grid, Windows.Forms.Keys.Space, 0, 3, 4)
                                   grid.CurrentCell = grid.Rows(0).Cells(1)
                                   zu.复制行ToolStripMenuItem.PerformClick()
                                   grid.CurrentCell = grid.Rows(1).Cells(1)
@@ -118,7 +98,7 @@ Public Class PeopleTests
                                   zu.反选ToolStripMenuItem.PerformClick()
                                   zu.Button1.PerformClick()
                               End Sub)
-        Assert.Equal({"G1 @@1@@", "G2 @@2@@3@@"}, Column("select name || ' ' || baohanrenyuan from renyuanzu order by idid"))
+        Assert.Equal({"G1 @@1@@", "G2 @@2@@3@@"}, Ui.Rows("select name || ' ' || baohanrenyuan from renyuanzu order by idid"))
     End Sub
 
     <Fact>
@@ -134,8 +114,8 @@ Public Class PeopleTests
                                   zu.Button5.PerformClick()
                                   zu.Button1.PerformClick()
                               End Sub)
-        Assert.Equal({"2 G4 @@", "4 G2 @@1@@"}, Column("select idid || ' ' || name || ' ' || baohanrenyuan from renyuanzu order by idid"))
-        Assert.Equal({"@2@", "@2@"}, Column("select renyuanidid from paichutiaojian order by idid"))
+        Assert.Equal({"2 G4 @@", "4 G2 @@1@@"}, Ui.Rows("select idid || ' ' || name || ' ' || baohanrenyuan from renyuanzu order by idid"))
+        Assert.Equal({"@2@", "@2@"}, Ui.Rows("select renyuanidid from paichutiaojian order by idid"))
     End Sub
 
     <Fact>
@@ -180,7 +160,7 @@ Public Class PeopleTests
                                                Click(f, "Button4")
                                            End Sub)
         Ui.Open("Formry", Sub(f) Return)
-        Assert.Equal({"B", "D"}, Column("select name from jibenxinxi order by idid"))
+        Assert.Equal({"B", "D"}, Ui.Rows("select name from jibenxinxi order by idid"))
         Assert.Equal(2, WindowsApplication1.My.MySettings.Default.renshu)
         Assert.Equal({"确定删除选定人员吗？", "裁减成功，请重启软件正常使用。"}, Ui.Messages.ToArray())
     End Sub
@@ -199,7 +179,7 @@ Public Class PeopleTests
         Ui.Open(screen, Sub(f)
                          Add(f, name)
                          Click(f, "Button1")
-                         Assert.Equal({"Zhang"}, Column("select name from jibenxinxi"))
+                         Assert.Equal({"Zhang"}, Ui.Rows("select name from jibenxinxi"))
                      End Sub)
         Assert.Equal({message}, Ui.Messages.ToArray())
     End Sub
@@ -220,7 +200,7 @@ Public Class PeopleTests
                                   zu.Button1.PerformClick()
                               End Sub)
         Assert.Equal({message}, Ui.Messages.ToArray())
-        Assert.Equal({"G1", "G2"}, Column("select name from renyuanzu order by idid"))
-        Assert.Equal({"@1@"}, Column("select renyuanidid from paichutiaojian"))
+        Assert.Equal({"G1", "G2"}, Ui.Rows("select name from renyuanzu order by idid"))
+        Assert.Equal({"@1@"}, Ui.Rows("select renyuanidid from paichutiaojian"))
     End Sub
 End Class

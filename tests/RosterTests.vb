@@ -76,14 +76,6 @@ Public Class RosterTests
         g.CurrentCell = g.Rows(row).Cells(0)
     End Sub
 
-    ' Answers the next save dialog with this file.
-    Private Shared Sub SaveAs(ByVal file As String)
-        Ui.WhenShown("", Sub(d)
-                             d.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = file
-                             d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
-                         End Sub)
-    End Sub
-
     <Fact>
     Public Sub AutomaticRosterFillsEveryShiftUnderTheRules()
         Ui.Fresh()
@@ -193,7 +185,7 @@ Public Class RosterTests
                                Dim b = CType(f, Formbanshu)
                                Assert.Equal({"A,0,2", "B,2,0", "C,2,0"}, Shown(b.DataGridView1))
                                Assert.Equal({"A,0,2", "B,2,0", "C,2,0"}, Shown(b.DataGridView2))
-                               SaveAs(file)
+                               Ui.ChooseFile(file)
                                b.Button2.PerformClick()
                            End Sub)
         Dim sheet = New HSSFWorkbook(IO.File.OpenRead(file)).GetSheetAt(0)

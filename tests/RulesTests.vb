@@ -22,9 +22,7 @@ Public Class RulesTests
     End Sub
 
     Private Function Rules() As String()
-        Return Ui.Query("select * from paichutiaojian order by idid").Rows.Cast(Of DataRow).Select(
-            Function(r) String.Join("|", r("renyuanidid"), r("paizai"), r("riqiidid"), r("banciidid"),
-                                    r("xuandingrenyuanzu"), r("xuandingriqizu"), r("xuandingbancizu"))).ToArray()
+        Return Ui.Rows("select renyuanidid, paizai, riqiidid, banciidid, xuandingrenyuanzu, xuandingriqizu, xuandingbancizu from paichutiaojian order by idid")
     End Function
 
     <Fact>

@@ -1,25 +1,12 @@
 ' 班次设置, 班次映射 and 班次组, opened as Form1 opens them.
 Public Class ShiftsTests
 
-    Private Function Rows(ByVal sql As String) As String()
-        Return Ui.Query(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
-    End Function
-
     ' Types into a grid cell as a user would, through the cell's editor.
     Private Sub Type(ByVal g As DataGridView, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
         g.CurrentCell = g(col, row)
         g.BeginEdit(True)
         g.EditingControl.Text = text
         g.EndEdit()
-    End Sub
-
-    ' Presses a key in the grid with these cells of one row selected.
-    Private Sub Press(ByVal g As DataGridView, ByVal key As Keys, ByVal row As Integer, ByVal ParamArray cols() As Integer)
-        g.ClearSelection()
-        For Each c In cols
-            g(c, row).Selected = True
-        Next
-        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(key)})
     End Sub
 
     ' Adds a shift with 班次名称 and 人数 typed and the times set through the time picker.
@@ -47,7 +34,7 @@ Public Class ShiftsTests
                               g.CurrentCell = g(0, 1)
                               b.Button1.PerformClick()
                           End Sub)
-        Assert.Equal({"Day|08:00|16:30|False|2|@所有日期@|@所有日期@", "Night|22:00|06:00|True|2|Weekend|1"}, Rows("select name, qishishijian, zhongzhishijian, ciri, renshu, fenbu, biaoti from banci"))
+        Assert.Equal({"Day|08:00|16:30|False|2|@所有日期@|@所有日期@", "Night|22:00|06:00|True|2|Weekend|1"}, Ui.Rows("select name, qishishijian, zhongzhishijian, ciri, renshu, fenbu, biaoti from banci"))
         Assert.Equal({"您的目前班次起始时间大于结束时间，系统认定结束时间为第二天，因此自动勾选跨日。"}, Ui.Messages.ToArray())
     End Sub
 
@@ -61,8 +48,8 @@ Public Class ShiftsTests
                               b.DataGridView1.CurrentCell = b.DataGridView1(0, 1)
                               b.Button7.PerformClick()
                           End Sub)
-        Assert.Equal({"1|B|22:00|06:00|3|12|True", "2|A|08:00|16:00|1|0|False"}, Rows("select idid, name, qishishijian, zhongzhishijian, renshu, houju, jiange from banci"))
-        Assert.Equal({"@@1@@"}, Rows("select baohanbanci from bancizu"))
+        Assert.Equal({"1|B|22:00|06:00|3|12|True", "2|A|08:00|16:00|1|0|False"}, Ui.Rows("select idid, name, qishishijian, zhongzhishijian, renshu, houju, jiange from banci"))
+        Assert.Equal({"@@1@@"}, Ui.Rows("select baohanbanci from bancizu"))
     End Sub
 
     <Fact>
@@ -75,8 +62,8 @@ Public Class ShiftsTests
                               b.DataGridView1.Rows(2).Selected = True
                               b.Button3.PerformClick()
                           End Sub)
-        Assert.Equal({"B"}, Rows("select name from banci"))
-        Assert.Equal({"B"}, Rows("select name from bancimap"))
+        Assert.Equal({"B"}, Ui.Rows("select name from banci"))
+        Assert.Equal({"B"}, Ui.Rows("select name from bancimap"))
         Assert.Equal({"确定删除选定班次吗？"}, Ui.Messages.ToArray())
     End Sub
 
@@ -103,9 +90,9 @@ Public Class ShiftsTests
                    Assert.True(m.IsDisposed)
                End Sub)
         Assert.Equal("是", WindowsApplication1.My.MySettings.Default.yingshe)
-        Assert.Equal({"是"}, Rows("select yingshe from setting1"))
-        Assert.Equal({"Day|True"}, Rows("select name, yiju2 from bancimap"))
-        Assert.Equal({"A|Day", "B|Day"}, Rows("select name, bancimapname from banci"))
+        Assert.Equal({"是"}, Ui.Rows("select yingshe from setting1"))
+        Assert.Equal({"Day|True"}, Ui.Rows("select name, yiju2 from bancimap"))
+        Assert.Equal({"A|Day", "B|Day"}, Ui.Rows("select name, bancimapname from banci"))
     End Sub
 
     <Fact>
@@ -120,10 +107,10 @@ Public Class ShiftsTests
                                 z.Button3.PerformClick()
                                 z.Button2.PerformClick()
                                 Type(g, 0, 1, "G")
-                                Press(g, Keys.Menu, 0, 2, 4)
+                                Ui.Press(g, Keys.Menu, 0, 2, 4)
                                 z.Button1.PerformClick()
                             End Sub)
-        Assert.Equal({"G|@@1@@3@@"}, Rows("select bancizumingcheng, baohanbanci from bancizu"))
+        Assert.Equal({"G|@@1@@3@@"}, Ui.Rows("select bancizumingcheng, baohanbanci from bancizu"))
     End Sub
 
     <Fact>
@@ -140,7 +127,7 @@ Public Class ShiftsTests
                               g.EndEdit()
                               Assert.Equal(1, g(5, 0).Value)
                           End Sub)
-        Assert.Empty(Rows("select name from banci"))
+        Assert.Empty(Ui.Rows("select name from banci"))
         Assert.Equal({"班次名中有重复项，请检查！", "部分内容没有填全，请检查！", "此处必须为整数数字！"}, Ui.Messages.ToArray())
     End Sub
 End Class

@@ -68,6 +68,28 @@ Public Module Ui
         Return t
     End Function
 
+    ' The rows of a query, each as its values joined by "|".
+    Public Function Rows(ByVal sql As String) As String()
+        Return Query(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
+
+    ' Answers the next file dialog with this file.
+    Public Sub ChooseFile(ByVal file As String)
+        WhenShown("", Sub(d)
+                          d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                          CType(d.AcceptButton, Button).PerformClick()
+                      End Sub)
+    End Sub
+
+    ' Presses a key in the grid with these cells of one row selected.
+    Public Sub Press(ByVal grid As DataGridView, ByVal key As Keys, ByVal row As Integer, ByVal ParamArray cols() As Integer)
+        grid.ClearSelection()
+        For Each c In cols
+            grid.Rows(row).Cells(c).Selected = True
+        Next
+        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(key)})
+    End Sub
+
     ' Runs the action on the UI thread and waits for it.
     Public Sub Run(ByVal action As Action)
         If pump Is Nothing Then
