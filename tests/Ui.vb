@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Threading
 Imports Mono.Data.Sqlite
 
@@ -38,7 +38,11 @@ Public Module Ui
         Messages.Clear()
         waiting.Clear()
         Answer = DialogResult.Yes
-        WindowsApplication1.My.MySettings.Default.Reset()
+        ' Each setting back to its default (under Mono, Reset reloads the saved user.config).
+        Dim settings = WindowsApplication1.My.MySettings.Default
+        For Each p As System.Configuration.SettingsProperty In settings.Properties
+            settings(p.Name) = System.ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
+        Next
         For Each marker In {"paibanpai", "paibansor", "paibancis"}
             File.Delete(Environment.SystemDirectory & "\" & marker & ".dll")
         Next
