@@ -38,11 +38,13 @@ Public Module Ui
         Messages.Clear()
         waiting.Clear()
         Answer = DialogResult.Yes
-        ' Each setting back to its default (under Mono, Reset reloads the saved user.config).
+        ' Each setting back to its default and saved, as for a new user (under Mono, Reset reloads
+        ' the saved user.config).
         Dim settings = WindowsApplication1.My.MySettings.Default
         For Each p As System.Configuration.SettingsProperty In settings.Properties
             settings(p.Name) = System.ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
         Next
+        settings.Save()
         For Each marker In {"paibanpai", "paibansor", "paibancis"}
             File.Delete(Environment.SystemDirectory & "\" & marker & ".dll")
         Next
