@@ -11,35 +11,12 @@ Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
 
+    ' The types that the program's parameters name.
     Public Enum OleDbType
         Empty = 0
-        SmallInt = 2
         [Integer] = 3
-        [Single] = 4
-        [Double] = 5
-        Currency = 6
         [Date] = 7
-        BSTR = 8
-        [Boolean] = 11
-        [Variant] = 12
-        [Decimal] = 14
-        TinyInt = 16
-        UnsignedTinyInt = 17
-        BigInt = 20
-        Guid = 72
-        Binary = 128
-        [Char] = 129
-        WChar = 130
-        Numeric = 131
-        DBDate = 133
-        DBTime = 134
-        DBTimeStamp = 135
-        VarChar = 200
-        LongVarChar = 201
         VarWChar = 202
-        LongVarWChar = 203
-        VarBinary = 204
-        LongVarBinary = 205
     End Enum
 
     <Serializable>
@@ -202,10 +179,8 @@ Namespace Global.System.Data.OleDb
         Public Overrides Property DbType As DbType
             Get
                 Select Case OleDbType
-                    Case OleDbType.Date, OleDbType.DBDate, OleDbType.DBTimeStamp : Return DbType.DateTime
+                    Case OleDbType.Date : Return DbType.DateTime
                     Case OleDbType.Integer : Return DbType.Int32
-                    Case OleDbType.Boolean : Return DbType.Boolean
-                    Case OleDbType.Double, OleDbType.Single : Return DbType.Double
                 End Select
                 Return If(OleDbType = OleDbType.Empty, DbType.Object, DbType.String)
             End Get
@@ -213,8 +188,6 @@ Namespace Global.System.Data.OleDb
                 Select Case value
                     Case DbType.Date, DbType.DateTime, DbType.DateTime2 : OleDbType = OleDbType.Date
                     Case DbType.Int16, DbType.Int32, DbType.Int64, DbType.Byte : OleDbType = OleDbType.Integer
-                    Case DbType.Boolean : OleDbType = OleDbType.Boolean
-                    Case DbType.Double, DbType.Single, DbType.Decimal, DbType.Currency : OleDbType = OleDbType.Double
                     Case DbType.Object : OleDbType = OleDbType.Empty
                     Case Else : OleDbType = OleDbType.VarWChar
                 End Select
@@ -247,10 +220,10 @@ Namespace Global.System.Data.OleDb
             Dim v As Object = Value
             If TypeOf v Is String Then
                 Select Case OleDbType
-                    Case OleDbType.Date, OleDbType.DBDate, OleDbType.DBTimeStamp
+                    Case OleDbType.Date
                         Dim d As DateTime
                         If DateTime.TryParse(CStr(v), CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then v = d
-                    Case OleDbType.Integer, OleDbType.SmallInt, OleDbType.BigInt, OleDbType.Double, OleDbType.Single, OleDbType.Currency
+                    Case OleDbType.Integer
                         Dim x As Double
                         If Double.TryParse(CStr(v), NumberStyles.Float, CultureInfo.CurrentCulture, x) Then v = x
                 End Select

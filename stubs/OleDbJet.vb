@@ -308,7 +308,7 @@ Namespace Global.System.Data.OleDb
             Dim nodes As List(Of SqlNode) = Tokenize(text, plan.ParamCount)
             If nodes.Count = 0 Then Throw New OleDbException("Invalid SQL statement; expected 'DELETE', 'INSERT', 'PROCEDURE', 'SELECT', or 'UPDATE'.")
             Dim first As SqlNode = nodes(0)
-            plan.IsQuery = first.IsWord("select", "pragma", "with") OrElse first.Kind = NK.Group
+            plan.IsQuery = first.IsWord("select")
             If first.IsWord("select") Then
                 Dim k As Integer = FindWord(nodes, 1, "into")
                 If k > 0 AndAlso k + 1 < nodes.Count AndAlso nodes(k + 1).Kind = NK.Quoted AndAlso
@@ -378,33 +378,17 @@ Namespace Global.System.Data.OleDb
             Return plan
         End Function
 
-        ''' <summary>Jet column definition -> SQLite: autonumber, dates, yes/no, text without case.</summary>
+        ''' <summary>Jet column definition -> SQLite: autonumber, text without case.</summary>
         Private Shared Function ColumnDef(d As List(Of SqlNode)) As List(Of SqlNode)
             Dim name As SqlNode = d(0)
             Dim rest As List(Of SqlNode) = d.GetRange(1, d.Count - 1)
             Dim t As String = If(rest.Count > 0, rest(0).Text.ToLowerInvariant(), "")
             Dim res As New List(Of SqlNode) From {name}
-            If FindWord(rest, 0, "identity", "autoincrement", "counter") >= 0 Then
+            If FindWord(rest, 0, "identity") >= 0 Then
                 res.Add(SqlNode.W("INTEGER PRIMARY KEY AUTOINCREMENT"))
                 Return res
             End If
-            Dim hasDefault As Boolean = FindWord(rest, 0, "default") >= 0
-            Select Case t
-                Case "datetime", "date", "time", "timestamp", "smalldatetime"
-                    rest(0) = SqlNode.W("DATETIME")
-                Case "bit", "yesno", "logical", "logical1", "boolean", "bool"
-                    rest(0) = SqlNode.W("BIT")
-                    If FindWord(rest, 0, "not") < 0 Then rest.Insert(1, SqlNode.W("NOT NULL"))
-                    If Not hasDefault Then rest.Add(SqlNode.W("DEFAULT 0"))
-                Case "text", "ntext", "memo", "longtext", "longchar", "note", "nvarchar", "varchar", "char", "nchar",
-                     "string", "alphanumeric", "character", "national", "varying"
-                    If FindWord(rest, 0, "collate") < 0 Then rest.Add(SqlNode.W("COLLATE NOCASE"))
-                Case "long", "counter" : rest(0) = SqlNode.W("INTEGER")
-                Case "short" : rest(0) = SqlNode.W("SMALLINT")
-                Case "byte" : rest(0) = SqlNode.W("TINYINT")
-                Case "single" : rest(0) = SqlNode.W("REAL")
-                Case "currency", "money" : rest(0) = SqlNode.W("NUMERIC")
-            End Select
+            If t = "ntext" OrElse t = "nvarchar" OrElse t = "varchar" Then rest.Add(SqlNode.W("COLLATE NOCASE"))
             res.AddRange(rest)
             Return res
         End Function
@@ -429,10 +413,6 @@ Namespace Global.System.Data.OleDb
                     Select Case src(j).Text.ToLowerInvariant()
                         Case "format" : src(j) = SqlNode.W("jetformat")
                         Case "rnd" : src(j) = SqlNode.W("jetrnd")
-                        Case "mid" : src(j) = SqlNode.W("substr")
-                        Case "len" : src(j) = SqlNode.W("length")
-                        Case "ucase" : src(j) = SqlNode.W("upper")
-                        Case "lcase" : src(j) = SqlNode.W("lower")
                     End Select
                 End If
             Next
@@ -457,11 +437,8 @@ Namespace Global.System.Data.OleDb
                 End If
                 If x.Kind = NK.Group AndAlso IsBoolGroup(x) AndAlso Not (prev IsNot Nothing AndAlso prev.IsWord("in")) Then
                     x = SqlNode.Grp(SqlNode.O("-"), x)            ' Jet True = -1
-                ElseIf x.IsWord("mod") Then
-                    x = SqlNode.O("%")
                 ElseIf (x.Kind = NK.Str OrElse x.Kind = NK.Param) AndAlso
-                       ((prev IsNot Nothing AndAlso (prev.IsOp(Cmp) OrElse prev.IsWord("like"))) OrElse (nxt IsNot Nothing AndAlso (nxt.IsOp(Cmp) OrElse nxt.IsWord("like")))) Then
-                    If x.Kind = NK.Str AndAlso prev IsNot Nothing AndAlso prev.IsWord("like") Then x = New SqlNode(NK.Str, x.Text.Replace("*"c, "%"c).Replace("?"c, "_"c))
+                       ((prev IsNot Nothing AndAlso prev.IsOp(Cmp)) OrElse (nxt IsNot Nothing AndAlso nxt.IsOp(Cmp))) Then
                     res.Add(x) : res.Add(SqlNode.W("COLLATE NOCASE")) : k += 1 : Continue While
                 End If
                 res.Add(x)
