@@ -49,7 +49,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub ShiftTickedIn指定班次IsShownInSettings()
         Ui.Fresh()
-        Ui.Query("insert into banci (name) values ('A'); insert into banci (name) values ('B')")
+        Ui.Sql("insert into banci (name) values ('A'), ('B')")
         Ui.Open("Formsettings", Sub(f)
                  Dim s = CType(f, Formsettings)
                  Dim shown As Boolean() = Nothing
@@ -72,7 +72,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub DateGroupKeepsItsTickedDates()
         Ui.Fresh()
-        Ui.Query("insert into riqileixing (riqi) values ('2010-03-30 00:00:00'), ('2010-03-31 00:00:00'), ('2010-04-01 00:00:00')")
+        Ui.Sql("insert into riqileixing (riqi) values ('2010-03-30 00:00:00'), ('2010-03-31 00:00:00'), ('2010-04-01 00:00:00')")
         Ui.Open("Formriqizu", Sub(f)
                  Dim r = CType(f, Formriqizu)
                  r.Button2.PerformClick()

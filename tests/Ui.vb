@@ -52,13 +52,7 @@ Public Module Ui
         File.Delete(db)
         AppDomain.CurrentDomain.SetData("DataDirectory", Application.StartupPath)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "排班软件.exe"), Path.Combine(Application.StartupPath, "排班软件.exe"), True)
-        Using con As New SqliteConnection("Data Source=" & db)
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.sql"))
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        Sql(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.sql")))
         WindowsApplication1.conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db
     End Sub
 
