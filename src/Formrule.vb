@@ -49,7 +49,9 @@ Public Class Formrule
 
         ' Each pass works on bs.Current. bs.Count is read once when the For starts. RemoveCurrent
         ' makes the following rule current, so every removal path uses Continue For and skips
-        ' MoveNext, or that rule would be stepped over.
+        ' MoveNext, or that rule would be stepped over. The grid hears no list change meanwhile:
+        ' under Mono it moves the position on by one after each removal.
+        bs.RaiseListChangedEvents = False
         If bs.Count > 0 Then
             bs.MoveFirst()
             For i1 As Integer = 1 To bs.Count
@@ -157,6 +159,8 @@ Public Class Formrule
                 bs.MoveNext()
             Next
         End If
+        bs.RaiseListChangedEvents = True
+        bs.ResetBindings(False)
 
         ComboBox1.Items.Clear()
         bsrenyuan.MoveFirst()
@@ -353,10 +357,10 @@ Public Class Formrule
         End If
 
 
-        ' The new row is committed to the table as Added by EndEdit. It reaches the database only
-        ' through Save or on closing.
-        bs.AddNew()
-        bs.MoveLast() 'Mono leaves the position where it was
+        ' The new row is added to the table as Added. It reaches the database only through Save or
+        ' on closing. Under Mono a row from bs.AddNew() leaves an empty grid row; Rows.Add once.
+        PaibanDataSet.paichutiaojian.Rows.Add(PaibanDataSet.paichutiaojian.NewRow())
+        bs.MoveLast()
         co = bs.Current
 
         row11 = co.Row

@@ -28,6 +28,7 @@ Public Class RulesTests
     <Fact>
     Public Sub AddedRulesKeepTheIdsTheRosterReads()
         Dim saved As String() = Nothing
+        Dim gridRows = 0
         Setup()
         OpenRules(Sub(f)
                       f.ComboBox1.SelectedItem = "A" : f.ComboBox2.SelectedItem = "不排在"
@@ -40,6 +41,7 @@ Public Class RulesTests
                       f.ComboBox1.SelectedItem = "甲组" : f.ComboBox2.SelectedItem = "优先排在"
                       f.ComboBox3.SelectedItem = "@所有日期@" : f.ComboBox4.SelectedItem = "@所有班次@"
                       f.Button1.PerformClick()
+                      gridRows = f.DataGridView1.Rows.Count
                       f.Button2.PerformClick()
                       saved = Rules()
                       f.Close()
@@ -48,6 +50,7 @@ Public Class RulesTests
                       "@所有人员@|限排在|@1@|@1@|True|True|True",
                       "@1@|优先排在|@所有日期@|@所有班次@|True|True|True"}, saved)
         Assert.Equal(saved, Rules())
+        Assert.Equal(3, gridRows)
         Assert.Empty(Ui.Messages)
     End Sub
 
@@ -79,8 +82,8 @@ Public Class RulesTests
     End Sub
 
     <Fact>
-    Public Sub RuleOfADeletedShiftIsDroppedOnOpening()
-        Setup({"旧名", "不排在", "旧班", "@1@"}, {"A", "限排在", "早班", "@2@"})
+    Public Sub RulesOfDeletedShiftsAreDroppedOnOpening()
+        Setup({"A", "限排在", "早班", "@2@"}, {"A", "优先排在", "早班", "@3@"}, {"旧名", "不排在", "旧班", "@1@"}, {"A", "限排在", "早班", "@4@"})
         Dim shown As String() = Nothing
         OpenRules(Sub(f)
                       shown = f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value & " " & r.Cells(3).Value)).ToArray()
