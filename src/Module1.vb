@@ -191,7 +191,9 @@ Module Module1
     Public value_not As Boolean
     Public a() As Boolean
     Public worktime() As Single
-    Public yidonging, bunengdong, zidong As Boolean
+    ' zidong starts True: until a roster is built in this run, 班次数统计 shows the last automatic
+    ' roster's counts that lxbs and lxbsmap keep.
+    Public yidonging, bunengdong As Boolean, zidong As Boolean = True
     Sub jiqima()
 
         Dim msc As ManagementObjectSearcher

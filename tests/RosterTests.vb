@@ -204,6 +204,15 @@ Public Class RosterTests
     End Sub
 
     <Fact>
+    Public Sub CountsOfTheLastAutomaticRosterBeforeARosterInThisRun()
+        SmallTeam()
+        Ui.Open("Formbanshu", Sub(f) Assert.Empty(Shown(CType(f, Formbanshu).DataGridView1)))
+        Paiban(Sub(f) f.Button8.PerformClick())
+        Ui.Restart()
+        Ui.Open("Formbanshu", Sub(f) Assert.Equal({"A,2,0", "B,2,0", "C,0,2"}, Shown(CType(f, Formbanshu).DataGridView2)))
+    End Sub
+
+    <Fact>
     Public Sub EachOrderPicksItsOwnPeople()
         Ui.Fresh()
         People("X", "Y", "Z")

@@ -53,7 +53,13 @@ Public Module Ui
         AppDomain.CurrentDomain.SetData("DataDirectory", Application.StartupPath)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "排班软件.exe"), Path.Combine(Application.StartupPath, "排班软件.exe"), True)
         Sql(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "paiban.sql")))
-        WindowsApplication1.conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db
+        Restart()
+    End Sub
+
+    ' Module1's fields as at a start of the program (its type initializer run again), on the database.
+    Public Sub Restart()
+        GetType(WindowsApplication1.Form1).Assembly.GetType("WindowsApplication1.Module1").TypeInitializer.Invoke(Nothing, Nothing)
+        WindowsApplication1.conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Database
     End Sub
 
     ' The rows of a query on the program's database, for the tests to look at.
