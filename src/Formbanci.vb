@@ -7,6 +7,10 @@ Public Class Formbanci
     End Sub
 
     Private Sub Formbanci_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Under Mono the grid raises no CellLeave when the focus leaves it, and keeps the row in edit
+        ' until another row is current: a pending pick is written and the row's edit ended first.
+        DataGridView1_CellLeave("", e_temp)
+        BanciBindingSource.EndEdit()
 
         ' This repeats the checks from the save button, with one addition: a name may not start
         ' with a digit. On any failure the method returns without writing. The close itself is not
@@ -452,6 +456,8 @@ Public Class Formbanci
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim gou As Boolean = False
+        DataGridView1_CellLeave("", e_temp)
+        BanciBindingSource.EndEdit()
 
         For i As Integer = 1 To DataGridView1.Rows.Count
             For j As Integer = 1 To DataGridView1.ColumnCount
@@ -658,10 +664,12 @@ Public Class Formbanci
     End Sub
 
     ''' <summary>
-    ''' The overlays are hidden first so they do not stay over the row that was being edited.
+    ''' A pending pick is written and the overlays are hidden first, so they do not stay over the
+    ''' row that was being edited.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
+        DataGridView1_CellLeave("", e_temp)
         DataGridView1.Controls.Item("DateTimePicker1").Visible = False
         DataGridView1.Controls.Item("combobox1").Visible = False
         Dim dr As DataRowView

@@ -359,6 +359,9 @@ Partial Public Class Formpaiban
     ''' example, renshu 2 and 3 give col1_1, col1_2, col2_1, col2_2 and col2_3.
     ''' </summary>
     Private Sub save_caogao()
+        ' Under Mono the grid raises no CellLeave when a button takes the focus: a pick still open in
+        ' ComboBox1 is written into its cell first.
+        If ComboBox1.Visible Then DataGridView3_CellLeave("", New DataGridViewCellEventArgs(DataGridView3.CurrentCell.ColumnIndex, DataGridView3.CurrentCell.RowIndex))
         Try
             Dim comm As New OleDbCommand
             comm.Connection = conn

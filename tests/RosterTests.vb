@@ -66,14 +66,15 @@ Public Class RosterTests
     End Function
 
     ' A click on a cell of the hand-made roster, a choice from the list over it (Nothing: 清除 from
-    ' the context menu), then on to the date column, which writes the choice into the cell.
-    Private Shared Sub Pick(ByVal f As Formpaiban, ByVal row As Integer, ByVal col As Integer, ByVal name As String)
+    ' the context menu), then on to the date column, which writes the choice into the cell (unless
+    ' a button is pressed straight after it).
+    Private Shared Sub Pick(ByVal f As Formpaiban, ByVal row As Integer, ByVal col As Integer, ByVal name As String, Optional ByVal moveOn As Boolean = True)
         Dim g = f.DataGridView3
         g.CurrentCell = g.Rows(row).Cells(col)
         GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellMouseEventArgs(col, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))})
         Assert.True(f.ComboBox1.Visible)
         If name Is Nothing Then f.ToolStripMenuItem1.PerformClick() Else f.ComboBox1.SelectedItem = name
-        g.CurrentCell = g.Rows(row).Cells(0)
+        If moveOn Then g.CurrentCell = g.Rows(row).Cells(0)
     End Sub
 
     <Fact>
@@ -151,11 +152,12 @@ Public Class RosterTests
                    f.TabControl1.SelectedIndex = 1
                    f.Button16.PerformClick()
                    Assert.Equal({"2024-01-01,A,B,C", "2024-01-02,B,,"}, Shown(f.DataGridView3))
+                   Pick(f, 1, 2, "C", False)
                    f.Button12.PerformClick()
                    Assert.Equal(0, f.TabControl1.SelectedIndex)
-                   Assert.Equal({"2024-01-01 Monday,A B,C,", "2024-01-02 Tuesday,B,,A C"}, Shown(f.DataGridView1))
+                   Assert.Equal({"2024-01-01 Monday,A B,C,", "2024-01-02 Tuesday,B C,,A"}, Shown(f.DataGridView1))
                    f.RadioButton2.Checked = True
-                   Assert.Equal({"2024-01-01 Monday,early,early,late", "2024-01-02 Tuesday,休息,early,休息"}, Shown(f.DataGridView2))
+                   Assert.Equal({"2024-01-01 Monday,early,early,late", "2024-01-02 Tuesday,休息,early,early"}, Shown(f.DataGridView2))
                End Sub)
     End Sub
 

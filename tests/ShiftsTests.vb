@@ -39,6 +39,26 @@ Public Class ShiftsTests
     End Sub
 
     <Fact>
+    Public Sub PickedTimeAndDateGroupAreKeptByTheButtonPressedNext()
+        Dim saved As String() = Nothing
+        Ui.Fresh()
+        Ui.Sql("insert into riqizu (riqizumingcheng, baohanriqi) values ('Weekend', '@@2020-01-04@@2020-01-05@@')")
+        Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, fenbu, biaoti) values ('Day', '08:00', '16:30', 2, '@所有日期@', '@所有日期@')")
+        Ui.Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f, g = b.DataGridView1
+                              g.CurrentCell = g(1, 0)
+                              b.DateTimePicker1.Value = CDate("2009-1-1 09:00")
+                              b.Button1.PerformClick()
+                              saved = Ui.Rows("select name, qishishijian, biaoti from banci")
+                              g.CurrentCell = g(4, 0)
+                              b.ComboBox1.SelectedItem = "Weekend"
+                              b.Button5.PerformClick()
+                          End Sub)
+        Assert.Equal({"Day|09:00|@所有日期@"}, saved)
+        Assert.Equal({"Day|09:00|1"}, Ui.Rows("select name, qishishijian, biaoti from banci"))
+    End Sub
+
+    <Fact>
     Public Sub MovedShiftKeepsItsOwnValuesAndItsMark()
         Ui.Fresh()
         Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, houju, jiange) values ('A', '08:00', '16:00', 1, 0, 0), ('B', '22:00', '06:00', 3, 12, 1)")
