@@ -775,14 +775,14 @@ Public Class Formbanci
             MsgBox("请点击保存后才能进行移动操作。")
             Exit Sub
         End If
-        ' yidonging makes CellEnter, CellLeave and CellMouseClick return at once. Without it they
-        ' would reopen the overlays and write them back while the current position moves between
-        ' the two rows.
-        yidonging = True
         ' Commits a value still open in the time picker or date-group list before the row is
         ' copied. Otherwise that value would be lost or land on the wrong row. If no cell has been
         ' entered yet, e_temp is Nothing and the Try in CellLeave absorbs the error.
         DataGridView1_CellLeave("", e_temp)
+        ' yidonging makes CellEnter, CellLeave and CellMouseClick return at once. Without it they
+        ' would reopen the overlays and write them back while the current position moves between
+        ' the two rows.
+        yidonging = True
         If BanciBindingSource.Count = 0 Then
             yidonging = False
             Exit Sub
@@ -933,8 +933,8 @@ Public Class Formbanci
             MsgBox("请点击保存后才能进行移动操作。")
             Exit Sub
         End If
-        yidonging = True
         DataGridView1_CellLeave("", e_temp)
+        yidonging = True
         If BanciBindingSource.Count = 0 Then
             yidonging = False
             Exit Sub
@@ -1243,6 +1243,7 @@ Public Class Formbanci
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        DataGridView1_CellLeave("", e_temp)
         worktime()
 
     End Sub

@@ -59,6 +59,29 @@ Public Class ShiftsTests
     End Sub
 
     <Fact>
+    Public Sub PickedTimeMovesWithItsShiftAndCountsInTheEstimate()
+        Dim saved As String() = Nothing, estimate As String = Nothing
+        Ui.Fresh()
+        Ui.Sql("insert into riqileixing (riqi) values ('2020-01-06')")
+        Ui.Sql("insert into jibenxinxi (name) values ('A')")
+        Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, qianju, fenbu, biaoti) values ('Day', '08:00', '16:00', 1, 0, '@所有日期@', '@所有日期@'), ('Late', '12:00', '20:00', 1, 0, '@所有日期@', '@所有日期@')")
+        Ui.Open("Formbanci", Sub(f)
+                              Dim b As Formbanci = f, g = b.DataGridView1
+                              g.CurrentCell = g(1, 1)
+                              b.DateTimePicker1.Value = CDate("2009-1-1 11:00")
+                              b.Button7.PerformClick()
+                              b.Button1.PerformClick()
+                              saved = Ui.Rows("select name, qishishijian, zhongzhishijian from banci order by idid")
+                              g.CurrentCell = g(3, 0)
+                              b.DateTimePicker1.Value = CDate("2009-1-1 22:00")
+                              b.Button8.PerformClick()
+                              estimate = b.Label3.Text
+                          End Sub)
+        Assert.Equal({"Late|11:00|20:00", "Day|08:00|16:00"}, saved)
+        Assert.Contains("预计总工时：19小时", estimate)
+    End Sub
+
+    <Fact>
     Public Sub MovedShiftKeepsItsOwnValuesAndItsMark()
         Ui.Fresh()
         Ui.Sql("insert into banci (name, qishishijian, zhongzhishijian, renshu, houju, jiange) values ('A', '08:00', '16:00', 1, 0, 0), ('B', '22:00', '06:00', 3, 12, 1)")
