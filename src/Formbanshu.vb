@@ -40,29 +40,31 @@ Public Class Formbanshu
             ' row.
             bsbanci.MoveFirst()
             con.Open()
-            For i As Integer = 1 To bsbanci.Count
-                Dim dr As DataRowView
-                dr = bsbanci.Current
-                ' The shift name becomes the column name inside brackets. Names must be unique and
-                ' must not contain "]", or ALTER TABLE throws; Load has no Catch for that.
-                cmd.CommandText = "Alter   Table   report6   Add   [" & dr.Row("name") & "] integer default 0"
-                '   增加字段
-                cmd.ExecuteNonQuery()
-                bsbanci.MoveNext()
-            Next
-            bsmap.MoveFirst()
-            For j As Integer = 1 To bsmap.Count
-                Dim dr As DataRowView
-                dr = bsmap.Current
-                cmd.CommandText = "Alter   Table   report7   Add   [" & dr.Row("name") & "] integer default 0"
-                '   增加字段
-                cmd.ExecuteNonQuery()
-                bsmap.MoveNext()
-            Next
-
-            ' The connection is closed again here. Fill and Update open and close a closed
-            ' connection themselves.
-            con.Close()
+            Try
+                For i As Integer = 1 To bsbanci.Count
+                    Dim dr As DataRowView
+                    dr = bsbanci.Current
+                    ' The shift name becomes the column name inside brackets. Names must be unique and
+                    ' must not contain "]", or ALTER TABLE throws; Load has no Catch for that.
+                    cmd.CommandText = "Alter   Table   report6   Add   [" & dr.Row("name") & "] integer default 0"
+                    '   增加字段
+                    cmd.ExecuteNonQuery()
+                    bsbanci.MoveNext()
+                Next
+                bsmap.MoveFirst()
+                For j As Integer = 1 To bsmap.Count
+                    Dim dr As DataRowView
+                    dr = bsmap.Current
+                    cmd.CommandText = "Alter   Table   report7   Add   [" & dr.Row("name") & "] integer default 0"
+                    '   增加字段
+                    cmd.ExecuteNonQuery()
+                    bsmap.MoveNext()
+                Next
+            Finally
+                ' The connection is closed again here, also when an ALTER fails. Fill and Update
+                ' open and close a closed connection themselves.
+                con.Close()
+            End Try
 
             dataset = New DataSet
             adapter1.SelectCommand = New OleDbCommand
@@ -240,7 +242,7 @@ Public Class Formbanshu
             cb = New OleDbCommandBuilder(adp)
 
 
-            ds.Tables.Clear()
+            dsmap.Tables.Clear()
             con.Open()
             adp.Fill(dsmap, "lxbsmap")
             con.Close()
@@ -387,7 +389,9 @@ Public Class Formbanshu
 
 
         Catch ex As Exception
-            ' Every export failure, including the Jet errors, ends up only in this message box.
+            ' Every export failure, including the Jet errors, ends up only in this message box, and
+            ' the connection is closed for the next try.
+            con.Close()
             MsgBox(ex.Message)
         End Try
     End Sub

@@ -8,7 +8,9 @@ Public Class Formjiangebanci
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Save first; ClearBeforeFill would wipe unsaved ticks.
+        ' Save first; ClearBeforeFill would wipe unsaved ticks. EndEdit commits a tick in the row
+        ' still being edited, which Update would skip.
+        Me.BanciBindingSource.EndEdit()
         Me.BanciTableAdapter.Update(Me.PaibanDataSet.banci)
         Me.BanciTableAdapter.Fill(Me.PaibanDataSet.banci)
         ' Formsettings keeps its own dataset; refetch it to show saved choices.

@@ -170,7 +170,7 @@ Public Class Formmap
             'of the currently selected cell.
             DataGridView1.Controls("combobox1").Size = New Size(r.Width, r.Height)
             DataGridView1.Controls("combobox1").Location = New Point(r.X, r.Y)
-            ' An empty cell leaves the previous ComboBox text in place.
+            ' An empty cell keeps the empty text that clearing the list above left.
             If DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString <> "" Then
                 ComboBox1.Text = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
             End If
