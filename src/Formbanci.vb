@@ -61,8 +61,8 @@ Public Class Formbanci
 
 
             ' When mapping is off, every shift gets its own map row with the same name and
-            ' unlimited bounds. The map row's idid is copied into bancimapid here, before the rows
-            ' are written to the database.
+            ' unlimited bounds. The idid copied here is the new row's temporary one; the pass after
+            ' the map is saved and refilled sets the database's idid, as in Button1_Click.
             BanciBindingSource.MoveFirst()
             For i As Integer = 1 To BanciBindingSource.Count
                 dr = BanciBindingSource.Current
@@ -81,6 +81,15 @@ Public Class Formbanci
             BanciBindingSource.EndEdit()
             Me.BancimapTableAdapter.Update(Me.PaibanDataSet.bancimap)
             Me.BancimapTableAdapter.Fill(Me.PaibanDataSet.bancimap)
+            BanciBindingSource.MoveFirst()
+            bsmap.MoveFirst()
+            For i As Integer = 1 To BanciBindingSource.Count
+                dr = BanciBindingSource.Current
+                p = bsmap.Current
+                dr.Row.Item("bancimapid") = p.Row.Item("idid")
+                BanciBindingSource.MoveNext()
+                bsmap.MoveNext()
+            Next
             Me.BanciTableAdapter.Update(Me.PaibanDataSet.banci)
             Me.BanciTableAdapter.Fill(Me.PaibanDataSet.banci)
 

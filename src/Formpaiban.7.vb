@@ -422,7 +422,9 @@ Partial Public Class Formpaiban
             dapter.Update(dataset2, "caogao")
 
         Catch ex As Exception
-
+            ' A failed step leaves no draft saved: the connection is closed and the user told.
+            conn.Close()
+            MsgBox(ex.Message)
         End Try
 
     End Sub

@@ -155,9 +155,11 @@ Public Class Formrenyuanzu
         ' savebiao leaves no unsaved change only when it saved; a refused save keeps the moves for later.
         If Not PaibanDataSet.HasChanges() Then ididsw()
 
-        ' Re-enables moving, which adding a group switched off.
-        Button5.Enabled = True
-        Button6.Enabled = True
+        ' Re-enables moving, which adding a group switched off, once the new groups are saved.
+        If Not PaibanDataSet.HasChanges() Then
+            Button5.Enabled = True
+            Button6.Enabled = True
+        End If
     End Sub
 
     Private Sub RedoSerialNo()

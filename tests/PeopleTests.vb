@@ -198,8 +198,12 @@ Public Class PeopleTests
                                   zu.DataGridView1.CurrentCell = zu.DataGridView1.Rows(0).Cells(1)
                                   zu.DataGridView1.CurrentCell.Value = name
                                   zu.Button1.PerformClick()
+                                  ' A new group not yet saved keeps moving off.
+                                  zu.Button2.PerformClick()
+                                  zu.Button1.PerformClick()
+                                  Assert.False(zu.Button5.Enabled)
                               End Sub)
-        Assert.Equal({message}, Ui.Messages.ToArray())
+        Assert.Equal({message, "人员组名称没有填全，请检查！"}, Ui.Messages.ToArray())
         Assert.Equal({"G1", "G2"}, Ui.Rows("select name from renyuanzu order by idid"))
         Assert.Equal({"@1@"}, Ui.Rows("select renyuanidid from paichutiaojian"))
     End Sub

@@ -36,6 +36,8 @@ Public Class ShiftsTests
                           End Sub)
         Assert.Equal({"Day|08:00|16:30|False|2|@所有日期@|@所有日期@", "Night|22:00|06:00|True|2|Weekend|1"}, Ui.Rows("select name, qishishijian, zhongzhishijian, ciri, renshu, fenbu, biaoti from banci"))
         Assert.Equal({"您的目前班次起始时间大于结束时间，系统认定结束时间为第二天，因此自动勾选跨日。"}, Ui.Messages.ToArray())
+        ' Closing with mapping off gives each shift a map row of its own, saved with its id.
+        Assert.Equal({"Day|Day", "Night|Night"}, Ui.Rows("select b.name, m.name from banci b, bancimap m where b.bancimapid = m.idid order by b.idid"))
     End Sub
 
     <Fact>
