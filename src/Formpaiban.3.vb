@@ -21,9 +21,9 @@ Partial Public Class Formpaiban
         Dim bsriqitemp As BindingSource
         ds = New DataSet
 
-        ' From here on, a failing statement is skipped and the next one runs, so an error never
-        ' stops this routine.
-        On Error Resume Next
+        ' From here on, a failing statement stops this routine and its message is shown, so no
+        ' step runs on a broken table (paiban.mdb is not replaced after a failed compaction).
+        On Error GoTo baocuo
         ' 删除以前所有表资料
         dataadapter2.InsertCommand = Nothing
         dataadapter2.UpdateCommand = Nothing
@@ -146,7 +146,7 @@ Partial Public Class Formpaiban
             comtemp.Connection = con
             ' Rows for this date that are not marked on duty go into the 休息 column, whatever their
             ' shift.
-            comtemp.CommandText = "select * from zhibandibiao,jibenxinxi where zhibandibiao.xingmingidid = jibenxinxi.idid and  not shifouzhiban = '1' and riqi = #" + Format(drv2.Row("riqi"), "yyyy-MM-dd") + "# group by xingmingidid"
+            comtemp.CommandText = "select xingmingidid, jibenxinxi.name from zhibandibiao,jibenxinxi where zhibandibiao.xingmingidid = jibenxinxi.idid and  not shifouzhiban = '1' and riqi = #" + Format(drv2.Row("riqi"), "yyyy-MM-dd") + "# group by xingmingidid, jibenxinxi.name"
             dataadtemp.SelectCommand = comtemp
             ds2 = New DataSet
             bsrenyuantemp = New BindingSource
@@ -179,7 +179,7 @@ Partial Public Class Formpaiban
         For i = 1 To bsbanci.Count
             drv = bsbanci.Current
             DataGridView1.Columns.Add("banci" & i, drv.Row("name"))
-            DataGridView1.Columns.Item("banci" & i).DataPropertyName = "@" & drv.Row("name")
+            DataGridView1.Columns.Item("banci" & i).DataPropertyName = drv.Row("name")
             bsbanci.MoveNext()
             Application.DoEvents()
         Next
@@ -192,6 +192,9 @@ Partial Public Class Formpaiban
                 DataGridView1.Columns.Item("riqi").DefaultCellStyle.Format = "dddd"
             End If
         End If
+        Exit Sub
+baocuo:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click

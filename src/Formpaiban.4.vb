@@ -406,7 +406,7 @@ Partial Public Class Formpaiban
             Application.DoEvents()
         Next i2
         DataGridView3.Columns.Remove(DataGridView3.Columns(0))
-        DataGridView3.Columns(1).HeaderText = "日期"
+        DataGridView3.Columns(0).HeaderText = "日期"
 
         DataGridView3.Refresh()
         Dim rect As Rectangle = DataGridView3.GetCellDisplayRectangle(0, 0, True)
@@ -465,6 +465,8 @@ Partial Public Class Formpaiban
 
         ' Columns.Clear raises column and cell events, and the flag is true only while they fire.
         datagridview3_clearing = True
+        ' reportcreat may have bound the grid, and rows cannot be added to a bound grid.
+        DataGridView3.DataSource = Nothing
         DataGridView3.Columns.Clear()
         datagridview3_clearing = False
         ' Clearing the columns also removes all rows, so row i1-1 below is the row just added for

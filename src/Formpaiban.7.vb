@@ -219,7 +219,7 @@ Partial Public Class Formpaiban
 
             '获得匹配的行
             bs3.Position = bs3.Find("riqi", CDate(row5.Row("riqi")).ToString("yyyy-MM-dd dddd"))
-            bs4.Position = bs3.Find("riqi", CDate(row5.Row("riqi")).ToString("yyyy-MM-dd dddd"))
+            bs4.Position = bs4.Find("riqi", CDate(row5.Row("riqi")).ToString("yyyy-MM-dd dddd"))
 
             row33 = bs3.Current
             row44 = bs4.Current

@@ -22,7 +22,7 @@ Module Module1
     Public EditCell As DataGridViewTextBoxEditingControl
     ''' <summary>
     ''' Runs one statement, opening and closing the shared conn around it, so conn must be closed on
-    ''' entry.
+    ''' entry. A failure closes conn and reaches the caller.
     ''' </summary>
     Sub sql_query(ByVal sqlstr As String) '执行（非查询）sql语句
 
@@ -35,6 +35,8 @@ Module Module1
             comm.ExecuteNonQuery()
             conn.Close()
         Catch ex As Exception
+            conn.Close()
+            Throw
         End Try
     End Sub
 
@@ -87,7 +89,7 @@ Module Module1
             thecmd.ExecuteNonQuery()
             conn.Close()
         Catch ex As Exception
-
+            conn.Close()
         End Try
 
     End Sub
