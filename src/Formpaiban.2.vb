@@ -457,7 +457,7 @@ Partial Public Class Formpaiban
                     dataadapter1.UpdateCommand.ExecuteNonQuery()
                     con.Close()
 
-                    If mypaichu.xuandingrenyuanzu = False And mypaichu.renyuan <> "@所有人员@" Then
+                    If mypaichu.xuandingrenyuanzu = False Then
 
                         myText = "update zhibandibiao,jibenxinxi where zhibandibiao.xingmingidid = jibenxinxi.idid and jibenxinxi.idid = " + mypaichu.renyuanidid.Replace("@", "")
 

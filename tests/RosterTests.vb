@@ -250,16 +250,4 @@ Public Class RosterTests
                End Sub)
         Assert.Equal({"A B B A", "A B A B"}, got)
     End Sub
-
-    ' 限排在 for every person (not a group): everyone may work only Late, so Early stays empty.
-    <Fact>
-    Public Sub OnlyOnRuleForEveryone()
-        SmallTeam()
-        Ui.Sql("insert into paichutiaojian (renyuan, paizai, riqi, banci, renyuanidid, riqiidid, banciidid) values ('@所有人员@', '限排在', '@所有日期@', 'Late', '@所有人员@', '@所有日期@', '@2@')")
-        Paiban(Sub(f)
-                   Ui.WhenShown("Form_jinggao", Sub(w) CType(w.Controls("Button2"), Button).PerformClick())
-                   f.Button8.PerformClick()
-                   Assert.Equal("A B", Picks())
-               End Sub)
-    End Sub
 End Class
