@@ -1,4 +1,0 @@
-Partial Class Formpaiban
-    Inherits System.Windows.Forms.Form
-
-End Class
