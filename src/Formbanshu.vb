@@ -10,7 +10,6 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class Formbanshu
 
-    Inherits System.Windows.Forms.Form
     Public cmd As New System.Data.OleDb.OleDbCommand
     Public adapter1 As New System.Data.OleDb.OleDbDataAdapter
     Public bsreport6 As New BindingSource

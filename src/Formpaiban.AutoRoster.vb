@@ -1,5 +1,4 @@
 Partial Public Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Builds the whole roster in five stages. It creates candidate rows, applies exclusion rules,

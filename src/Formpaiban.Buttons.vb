@@ -1,7 +1,6 @@
 Imports System.Data.OleDb
 
 Partial Public Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     Private Sub lxb3()
         Dim adapter2 As OleDbDataAdapter

@@ -1,5 +1,4 @@
 Partial Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     '注意: 以下过程是 Windows 窗体设计器所必需的
     '可以使用 Windows 窗体设计器修改它。

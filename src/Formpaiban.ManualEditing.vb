@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Partial Public Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     Private Sub build_zidong()
         Dim no As Integer

@@ -1,7 +1,5 @@
 Partial Public Class Formpaiban
 
-    Inherits System.Windows.Forms.Form
-
     Private Sub build_shoudong()
 
         Dim i2 As Integer

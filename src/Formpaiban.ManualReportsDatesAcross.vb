@@ -2,7 +2,6 @@ Imports System.Data.OleDb
 Imports System.Windows.Forms.Application
 
 Partial Public Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Rebuilds report (one row per date, one column per bsmap entry plus 休息) and report2 (one row

@@ -1,5 +1,4 @@
 Partial Public Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     '排班表----------开始
 

@@ -1,5 +1,4 @@
 Partial Public Class Formpaiban
-    Inherits System.Windows.Forms.Form
 
     Public WithEvents bsriqi As System.Windows.Forms.BindingSource
 
