@@ -190,8 +190,8 @@ Public Class Formbanci
         ComboBox1.Items.Add("@所有日期@")
         For i As Integer = 1 To riqizubs.Count
             Dim dr As DataRowView = riqizubs.Current
-            Dim PaibanDataSet2 As paibanDataSet.riqizuRow = dr.Row
-            ComboBox1.Items.Add(PaibanDataSet2.riqizumingcheng)
+            Dim riqizurow As paibanDataSet.riqizuRow = dr.Row
+            ComboBox1.Items.Add(riqizurow.riqizumingcheng)
             riqizubs.MoveNext()
         Next
         ComboBox1.Items.Add("...新建日期组")
@@ -201,18 +201,13 @@ Public Class Formbanci
         DateTimePicker1.Value = "2009-1-1 8:00:00"
         BanciTableAdapter.Fill(PaibanDataSet.banci)
 
-        Dim DT As New DateTimePicker
-        DT.ShowUpDown = True
-        DT.Format = DateTimePickerFormat.Time
         ' The picker and the list are placed inside the grid so that GetCellDisplayRectangle
         ' coordinates, which are relative to the grid, can be used as their Location directly.
         DataGridView1.Controls.Add(DateTimePicker1)
-        DT.Name = "dp1"
-        DT.Visible = False
 
         renshu = False
         DataGridView1.Controls.Add(ComboBox1)
-        Dim dr3, dr2, dr4 As DataRowView
+        Dim dr3, dr2 As DataRowView
         BanciBindingSource.MoveFirst()
         For i As Integer = 1 To BanciBindingSource.Count
             dr2 = BanciBindingSource.Current
@@ -225,8 +220,7 @@ Public Class Formbanci
                     riqizubs.Position = riqizubs.Find("idid", dr2.Row.Item("biaoti"))
                     dr3 = riqizubs.Current
                     If dr3.Row.Item("idid") = dr2.Row.Item("biaoti") Then
-                        dr4 = riqizubs.Current
-                        dr2.Row.Item("fenbu") = dr4.Row.Item("riqizumingcheng")
+                        dr2.Row.Item("fenbu") = dr3.Row.Item("riqizumingcheng")
                     Else
                         dr2.Row.Item("fenbu") = "@所有日期@"
                     End If
@@ -477,9 +471,6 @@ Public Class Formbanci
                     Exit Sub
                 End If
             Next
-            Dim zhengfu As String
-            zhengfu = DataGridView1.Rows(i - 1).Cells(0).Value
-
         Next
         ' Duplicate names are found by sorting a copy and comparing neighbours. Fewer than two
         ' shifts skips the check.
@@ -1242,8 +1233,7 @@ Public Class Formbanci
 
             Dim strInput As String = e.FormattedValue
 
-            Dim blnNumeric As Boolean = IsNumeric(strInput)
-            If Not blnNumeric Then
+            If Not IsNumeric(strInput) Then
                 MsgBox("该处必须为数字！")
                 e.Cancel = True
             End If
@@ -1261,16 +1251,14 @@ Public Class Formbanci
     ''' </summary>
     Private Sub worktime()
         Dim pingjun As Single
-        Dim renyuangzs, dayssingle As Single
+        Dim renyuangzs, hourssingle As Single
         Dim days As Integer
         Dim ciri As Boolean
         Dim dr As DataRowView
         Dim dr1 As DataRowView
-        Dim paiban As paibanDataSet.banciRow
+        Dim bancirow As paibanDataSet.banciRow
         Dim biaoti As String
         Dim banciall As Integer = 0
-        Dim aa As String
-        aa = ""
 
         ciri = False
         Dim worktimes As Single = 0
@@ -1281,9 +1269,9 @@ Public Class Formbanci
             ' gathered so far are used.
             For i As Integer = 1 To BanciBindingSource.Count
                 dr = BanciBindingSource.Current
-                paiban = dr.Row
+                bancirow = dr.Row
                 Try
-                    ciri = paiban.ciri
+                    ciri = bancirow.ciri
                 Catch ex As Exception
                 End Try
                 Try
@@ -1291,25 +1279,25 @@ Public Class Formbanci
                     ' 2 gives 10 - 2 = 8.
                     If ciri = False Then
                         Dim ts1 As TimeSpan
-                        ts1 = CDate(paiban.zhongzhishijian) - CDate(paiban.qishishijian)
+                        ts1 = CDate(bancirow.zhongzhishijian) - CDate(bancirow.qishishijian)
 
-                        dayssingle = ts1.TotalHours
-                        dayssingle = dayssingle - paiban.qianju
+                        hourssingle = ts1.TotalHours
+                        hourssingle = hourssingle - bancirow.qianju
                     Else
                         Dim ts1 As TimeSpan
 
-                        ts1 = CDate(paiban.zhongzhishijian) - CDate(paiban.qishishijian)
+                        ts1 = CDate(bancirow.zhongzhishijian) - CDate(bancirow.qishishijian)
                         ' For an overnight shift the negative difference is lifted by a day.
                         ' Example: 22:00 to 06:00 gives -16 + 24 = 8.
-                        dayssingle = ts1.TotalHours + 24
-                        dayssingle = dayssingle - paiban.qianju
+                        hourssingle = ts1.TotalHours + 24
+                        hourssingle = hourssingle - bancirow.qianju
                     End If
                 Catch ex As Exception
                     ' Shifts whose times do not convert still count in banciall but add no hours.
-                    dayssingle = 0
+                    hourssingle = 0
                 End Try
 
-                biaoti = paiban.biaoti
+                biaoti = bancirow.biaoti
                 If biaoti.Contains("所有日期") Then
                     days = bsriqi.Count
                 Else
@@ -1324,8 +1312,8 @@ Public Class Formbanci
                     End If
                 End If
                 ' Example: 5 days × 8 hours × 2 people adds 80 hours and 10 shifts.
-                worktimes = worktimes + (days * dayssingle * paiban.renshu)
-                banciall = banciall + days * paiban.renshu
+                worktimes = worktimes + (days * hourssingle * bancirow.renshu)
+                banciall = banciall + days * bancirow.renshu
 
                 BanciBindingSource.MoveNext()
             Next
