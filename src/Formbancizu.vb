@@ -49,7 +49,7 @@ Partial Public Class Formbancizu
     Private Sub Formbancizu_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim drv, drv1 As DataRowView
         Dim dr1 As paibanDataSet.bancizuRow
-        Dim banci2group As String() '班次映射到组中结果
+        Dim zuname As String() '组名，查重名用
         Dim rownumber, columnnumber As Integer
         '检查空行
         For rownumber = 1 To DataGridView1.Rows.Count
@@ -84,18 +84,18 @@ Partial Public Class Formbancizu
 
         '检查重名
 
-        ReDim banci2group(zubs.Count - 1)
+        ReDim zuname(zubs.Count - 1)
         For rownumber = 1 To zubs.Count
-            banci2group(rownumber - 1) = DataGridView1.Rows.Item(rownumber - 1).Cells(1).Value
+            zuname(rownumber - 1) = DataGridView1.Rows.Item(rownumber - 1).Cells(1).Value
         Next
 
         ' After sorting, equal names sit next to each other, so comparing neighbours finds any
         ' duplicate. {"B","A","B"} becomes {"A","B","B"}.
-        Array.Sort(banci2group)
+        Array.Sort(zuname)
 
         If zubs.Count >= 2 Then
             For rownumber = 0 To zubs.Count - 2
-                If banci2group(rownumber) = banci2group(rownumber + 1) Then
+                If zuname(rownumber) = zuname(rownumber + 1) Then
                     Return
                 End If
             Next
@@ -132,12 +132,12 @@ Partial Public Class Formbancizu
         ' a is the copy-row buffer, holding one "0" or "1" per shift column.
         If DataGridView1.CurrentRow Is Nothing Then
             ReDim a(0)
-            a(0) = CStr("0")
+            a(0) = "0"
         Else
             ReDim a(DataGridView1.CurrentRow.Cells.Count)
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
 
-                a(i - 1) = CStr("0")
+                a(i - 1) = "0"
 
             Next
         End If
@@ -156,18 +156,17 @@ Partial Public Class Formbancizu
     Private Sub DataGridView1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyUp
         ' A single selected cell is left to the grid's own handling.
         If DataGridView1.SelectedCells.Count = 1 Then Exit Sub
-        Dim r As String = e.KeyValue.ToString
         Dim dgvcell As DataGridViewCell
 
-        ' Space (32) unchecks and Alt (18) checks every selected checkbox cell; the serial and
+        ' Space unchecks and Alt checks every selected checkbox cell; the serial and
         ' name columns are skipped.
-        If r = "32" Then
+        If e.KeyValue = Keys.Space Then
             For Each dgvcell In Me.DataGridView1.SelectedCells
                 If DataGridView1.Columns.Item(dgvcell.ColumnIndex).GetType.ToString = "System.Windows.Forms.DataGridViewCheckBoxColumn" Then dgvcell.Value = False
             Next
             DataGridView1.CurrentCell = Nothing
         End If
-        If r = "18" Then
+        If e.KeyValue = Keys.Menu Then
             For Each dgvcell In Me.DataGridView1.SelectedCells
                 If DataGridView1.Columns.Item(dgvcell.ColumnIndex).GetType.ToString = "System.Windows.Forms.DataGridViewCheckBoxColumn" Then dgvcell.Value = True
             Next
@@ -188,7 +187,7 @@ Partial Public Class Formbancizu
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim drv, drv1 As DataRowView
         Dim dr1 As paibanDataSet.bancizuRow
-        Dim banci2group As String() '班次映射到组中结果
+        Dim zuname As String() '组名，查重名用
         Dim rownumber, columnnumber As Integer
 
         '检查空行
@@ -220,16 +219,16 @@ Partial Public Class Formbancizu
 
         '检查重名
 
-        ReDim banci2group(zubs.Count - 1)
+        ReDim zuname(zubs.Count - 1)
         For rownumber = 1 To zubs.Count
-            banci2group(rownumber - 1) = DataGridView1.Rows.Item(rownumber - 1).Cells(1).Value
+            zuname(rownumber - 1) = DataGridView1.Rows.Item(rownumber - 1).Cells(1).Value
         Next
 
-        Array.Sort(banci2group)
+        Array.Sort(zuname)
 
         If zubs.Count >= 2 Then
             For rownumber = 0 To zubs.Count - 2
-                If banci2group(rownumber) = banci2group(rownumber + 1) Then
+                If zuname(rownumber) = zuname(rownumber + 1) Then
                     MsgBox("组名中有重复项，请检查！")
                     Return
                 End If
@@ -515,9 +514,9 @@ Partial Public Class Formbancizu
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
                 ' A cleared checkbox becomes "0" and a checked one "1", indexed from 0 by shift.
                 If DataGridView1.CurrentRow.Cells(i + 1).Value = False Then
-                    a(i - 1) = CStr("0")
+                    a(i - 1) = "0"
                 Else
-                    a(i - 1) = CStr("1")
+                    a(i - 1) = "1"
                 End If
             Next
             DataGridView1.EndEdit()
@@ -531,7 +530,7 @@ Partial Public Class Formbancizu
         Try
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
                 ' Any entry other than "0" checks the box.
-                If a(i - 1) = CStr("0") Then
+                If a(i - 1) = "0" Then
                     DataGridView1.CurrentRow.Cells(i + 1).Value = False
                 Else
                     DataGridView1.CurrentRow.Cells(i + 1).Value = True
