@@ -228,18 +228,15 @@ Public Class Formmap
     End Sub
 
     Private Sub DataGridView1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles DataGridView1.Scroll
-        Dim obj As Object = ""
-
         ' The overlay does not move with scrolled cells, so it is hidden and its value committed.
         ' Mono also raises Scroll while InitializeComponent sizes the grid, before there is an overlay.
         If Not Visible Then Exit Sub
-        DataGridView1_CellLeave(obj, Module1.e_temp)
+        DataGridView1_CellLeave("", Module1.e_temp)
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim dv, dv1, dv2 As DataRowView
-        Dim o1(), o2(), o3 As Object
-        o3 = ""
+        Dim o1(), o2() As Object
 
         ' The reorder swaps six field values between adjacent rows rather than moving rows, so
         ' idid stays with its position. This is why the confirm button re-links shifts by name and
@@ -289,8 +286,7 @@ Public Class Formmap
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim dv, dv1, dv2 As DataRowView
-        Dim o1(), o2(), o3 As Object
-        o3 = ""
+        Dim o1(), o2() As Object
 
         If bsmap.Count = 0 Then Exit Sub
         If bsmap.Position = bsmap.Count - 1 Then Exit Sub
