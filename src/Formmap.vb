@@ -236,7 +236,7 @@ Public Class Formmap
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim dv, dv1, dv2 As DataRowView
-        Dim o1(), o2() As Object
+        Dim benhang(), linhang() As Object
 
         ' The reorder swaps six field values between adjacent rows rather than moving rows, so
         ' idid stays with its position. This is why the confirm button re-links shifts by name and
@@ -244,40 +244,40 @@ Public Class Formmap
         If bsmap.Count = 0 Then Exit Sub
         If bsmap.Position = 0 Then Exit Sub
 
-        ReDim o1(25), o2(25)
+        ReDim benhang(25), linhang(25)
 
             dv1 = bsmap.Current
-            o1(0) = dv1.Row("name")
-            o1(1) = dv1.Row("yiju2")
-            o1(2) = dv1.Row("zdyb")
-            o1(3) = dv1.Row("lxxx")
-            o1(4) = dv1.Row("tbzx")
-            o1(5) = dv1.Row("tbzd")
+            benhang(0) = dv1.Row("name")
+            benhang(1) = dv1.Row("yiju2")
+            benhang(2) = dv1.Row("zdyb")
+            benhang(3) = dv1.Row("lxxx")
+            benhang(4) = dv1.Row("tbzx")
+            benhang(5) = dv1.Row("tbzd")
             bsmap.MovePrevious()
 
             dv2 = bsmap.Current
-            o2(0) = dv2.Row("name")
-            o2(1) = dv2.Row("yiju2")
-            o2(2) = dv2.Row("zdyb")
-            o2(3) = dv2.Row("lxxx")
-            o2(4) = dv2.Row("tbzx")
-            o2(5) = dv2.Row("tbzd")
+            linhang(0) = dv2.Row("name")
+            linhang(1) = dv2.Row("yiju2")
+            linhang(2) = dv2.Row("zdyb")
+            linhang(3) = dv2.Row("lxxx")
+            linhang(4) = dv2.Row("tbzx")
+            linhang(5) = dv2.Row("tbzd")
 
-            dv2.Row("name") = o1(0)
-            dv2.Row("yiju2") = o1(1)
-            dv2.Row("zdyb") = o1(2)
-            dv2.Row("lxxx") = o1(3)
-            dv2.Row("tbzx") = o1(4)
-            dv2.Row("tbzd") = o1(5)
+            dv2.Row("name") = benhang(0)
+            dv2.Row("yiju2") = benhang(1)
+            dv2.Row("zdyb") = benhang(2)
+            dv2.Row("lxxx") = benhang(3)
+            dv2.Row("tbzx") = benhang(4)
+            dv2.Row("tbzd") = benhang(5)
 
             bsmap.MoveNext()
             dv = bsmap.Current
-            dv.Row("name") = o2(0)
-            dv.Row("yiju2") = o2(1)
-            dv.Row("zdyb") = o2(2)
-            dv.Row("lxxx") = o2(3)
-            dv.Row("tbzx") = o2(4)
-            dv.Row("tbzd") = o2(5)
+            dv.Row("name") = linhang(0)
+            dv.Row("yiju2") = linhang(1)
+            dv.Row("zdyb") = linhang(2)
+            dv.Row("lxxx") = linhang(3)
+            dv.Row("tbzx") = linhang(4)
+            dv.Row("tbzd") = linhang(5)
             ' Selection ends on the upper row, so it follows the item that moved up.
             bsmap.MovePrevious()
             bsmap.EndEdit()
@@ -286,46 +286,46 @@ Public Class Formmap
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim dv, dv1, dv2 As DataRowView
-        Dim o1(), o2() As Object
+        Dim benhang(), linhang() As Object
 
         If bsmap.Count = 0 Then Exit Sub
         If bsmap.Position = bsmap.Count - 1 Then Exit Sub
 
-        ReDim o1(25), o2(25)
+        ReDim benhang(25), linhang(25)
 
         dv1 = bsmap.Current
-        o1(0) = dv1.Row("name")
-        o1(1) = dv1.Row("yiju2")
-        o1(2) = dv1.Row("zdyb")
-        o1(3) = dv1.Row("lxxx")
-        o1(4) = dv1.Row("tbzx")
-        o1(5) = dv1.Row("tbzd")
+        benhang(0) = dv1.Row("name")
+        benhang(1) = dv1.Row("yiju2")
+        benhang(2) = dv1.Row("zdyb")
+        benhang(3) = dv1.Row("lxxx")
+        benhang(4) = dv1.Row("tbzx")
+        benhang(5) = dv1.Row("tbzd")
 
         bsmap.MoveNext()
 
         dv2 = bsmap.Current
-        o2(0) = dv2.Row("name")
-        o2(1) = dv2.Row("yiju2")
-        o2(2) = dv2.Row("zdyb")
-        o2(3) = dv2.Row("lxxx")
-        o2(4) = dv2.Row("tbzx")
-        o2(5) = dv2.Row("tbzd")
+        linhang(0) = dv2.Row("name")
+        linhang(1) = dv2.Row("yiju2")
+        linhang(2) = dv2.Row("zdyb")
+        linhang(3) = dv2.Row("lxxx")
+        linhang(4) = dv2.Row("tbzx")
+        linhang(5) = dv2.Row("tbzd")
 
-        dv2.Row("name") = o1(0)
-        dv2.Row("yiju2") = o1(1)
-        dv2.Row("zdyb") = o1(2)
-        dv2.Row("lxxx") = o1(3)
-        dv2.Row("tbzx") = o1(4)
-        dv2.Row("tbzd") = o1(5)
+        dv2.Row("name") = benhang(0)
+        dv2.Row("yiju2") = benhang(1)
+        dv2.Row("zdyb") = benhang(2)
+        dv2.Row("lxxx") = benhang(3)
+        dv2.Row("tbzx") = benhang(4)
+        dv2.Row("tbzd") = benhang(5)
 
         bsmap.MovePrevious()
         dv = bsmap.Current
-        dv.Row("name") = o2(0)
-        dv.Row("yiju2") = o2(1)
-        dv.Row("zdyb") = o2(2)
-        dv.Row("lxxx") = o2(3)
-        dv.Row("tbzx") = o2(4)
-        dv.Row("tbzd") = o2(5)
+        dv.Row("name") = linhang(0)
+        dv.Row("yiju2") = linhang(1)
+        dv.Row("zdyb") = linhang(2)
+        dv.Row("lxxx") = linhang(3)
+        dv.Row("tbzx") = linhang(4)
+        dv.Row("tbzd") = linhang(5)
         ' Selection ends on the lower row, so it follows the item that moved down.
         bsmap.MoveNext()
         bsmap.EndEdit()

@@ -551,72 +551,72 @@ Public Class Formrule
     ''' </summary>
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim drv As DataRowView
-        Dim obj1(13) As Object
-        Dim obj2(13) As Object
+        Dim benhang(13) As Object
+        Dim linhang(13) As Object
 
         If bs.Count = 0 Then Exit Sub
         If bs.Position = 0 Then Exit Sub
         drv = bs.Current
-        obj1(0) = drv.Row.Item("renyuan")
-        obj1(1) = drv.Row.Item("paizai")
-        obj1(2) = drv.Row.Item("riqi")
-        obj1(3) = drv.Row.Item("banci")
+        benhang(0) = drv.Row.Item("renyuan")
+        benhang(1) = drv.Row.Item("paizai")
+        benhang(2) = drv.Row.Item("riqi")
+        benhang(3) = drv.Row.Item("banci")
 
-        obj1(4) = drv.Row.Item("xuandingriqizu")
-        obj1(5) = drv.Row.Item("xuandingbancizu")
-        obj1(6) = drv.Row.Item("xuandingrenyuanzu")
-        obj1(7) = drv.Row.Item("suoshutaizhan")
-        obj1(8) = drv.Row.Item("renyuanidid")
-        obj1(9) = drv.Row.Item("riqiidid")
-        obj1(10) = drv.Row.Item("banciidid")
+        benhang(4) = drv.Row.Item("xuandingriqizu")
+        benhang(5) = drv.Row.Item("xuandingbancizu")
+        benhang(6) = drv.Row.Item("xuandingrenyuanzu")
+        benhang(7) = drv.Row.Item("suoshutaizhan")
+        benhang(8) = drv.Row.Item("renyuanidid")
+        benhang(9) = drv.Row.Item("riqiidid")
+        benhang(10) = drv.Row.Item("banciidid")
 
 
         bs.MovePrevious()
 
 
         drv = bs.Current
-        obj2(0) = drv.Row.Item("renyuan")
-        obj2(1) = drv.Row.Item("paizai")
-        obj2(2) = drv.Row.Item("riqi")
-        obj2(3) = drv.Row.Item("banci")
+        linhang(0) = drv.Row.Item("renyuan")
+        linhang(1) = drv.Row.Item("paizai")
+        linhang(2) = drv.Row.Item("riqi")
+        linhang(3) = drv.Row.Item("banci")
 
-        obj2(4) = drv.Row.Item("xuandingriqizu")
-        obj2(5) = drv.Row.Item("xuandingbancizu")
-        obj2(6) = drv.Row.Item("xuandingrenyuanzu")
-        obj2(7) = drv.Row.Item("suoshutaizhan")
-        obj2(8) = drv.Row.Item("renyuanidid")
-        obj2(9) = drv.Row.Item("riqiidid")
-        obj2(10) = drv.Row.Item("banciidid")
+        linhang(4) = drv.Row.Item("xuandingriqizu")
+        linhang(5) = drv.Row.Item("xuandingbancizu")
+        linhang(6) = drv.Row.Item("xuandingrenyuanzu")
+        linhang(7) = drv.Row.Item("suoshutaizhan")
+        linhang(8) = drv.Row.Item("renyuanidid")
+        linhang(9) = drv.Row.Item("riqiidid")
+        linhang(10) = drv.Row.Item("banciidid")
 
-        drv.Row.Item("renyuan") = obj1(0)
-        drv.Row.Item("paizai") = obj1(1)
-        drv.Row.Item("riqi") = obj1(2)
-        drv.Row.Item("banci") = obj1(3)
+        drv.Row.Item("renyuan") = benhang(0)
+        drv.Row.Item("paizai") = benhang(1)
+        drv.Row.Item("riqi") = benhang(2)
+        drv.Row.Item("banci") = benhang(3)
 
-        drv.Row.Item("xuandingriqizu") = obj1(4)
-        drv.Row.Item("xuandingbancizu") = obj1(5)
-        drv.Row.Item("xuandingrenyuanzu") = obj1(6)
-        drv.Row.Item("suoshutaizhan") = obj1(7)
-        drv.Row.Item("renyuanidid") = obj1(8)
-        drv.Row.Item("riqiidid") = obj1(9)
-        drv.Row.Item("banciidid") = obj1(10)
+        drv.Row.Item("xuandingriqizu") = benhang(4)
+        drv.Row.Item("xuandingbancizu") = benhang(5)
+        drv.Row.Item("xuandingrenyuanzu") = benhang(6)
+        drv.Row.Item("suoshutaizhan") = benhang(7)
+        drv.Row.Item("renyuanidid") = benhang(8)
+        drv.Row.Item("riqiidid") = benhang(9)
+        drv.Row.Item("banciidid") = benhang(10)
 
 
         bs.MoveNext()
 
         drv = bs.Current
-        drv.Row.Item("renyuan") = obj2(0)
-        drv.Row.Item("paizai") = obj2(1)
-        drv.Row.Item("riqi") = obj2(2)
-        drv.Row.Item("banci") = obj2(3)
+        drv.Row.Item("renyuan") = linhang(0)
+        drv.Row.Item("paizai") = linhang(1)
+        drv.Row.Item("riqi") = linhang(2)
+        drv.Row.Item("banci") = linhang(3)
 
-        drv.Row.Item("xuandingriqizu") = obj2(4)
-        drv.Row.Item("xuandingbancizu") = obj2(5)
-        drv.Row.Item("xuandingrenyuanzu") = obj2(6)
-        drv.Row.Item("suoshutaizhan") = obj2(7)
-        drv.Row.Item("renyuanidid") = obj2(8)
-        drv.Row.Item("riqiidid") = obj2(9)
-        drv.Row.Item("banciidid") = obj2(10)
+        drv.Row.Item("xuandingriqizu") = linhang(4)
+        drv.Row.Item("xuandingbancizu") = linhang(5)
+        drv.Row.Item("xuandingrenyuanzu") = linhang(6)
+        drv.Row.Item("suoshutaizhan") = linhang(7)
+        drv.Row.Item("renyuanidid") = linhang(8)
+        drv.Row.Item("riqiidid") = linhang(9)
+        drv.Row.Item("banciidid") = linhang(10)
 
         bs.EndEdit()
         bs.MovePrevious()
@@ -628,72 +628,72 @@ Public Class Formrule
     ''' </summary>
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim drv As DataRowView
-        Dim obj1(13) As Object
-        Dim obj2(13) As Object
+        Dim benhang(13) As Object
+        Dim linhang(13) As Object
 
         If bs.Count = 0 Then Exit Sub
         If bs.Position = bs.Count - 1 Then Exit Sub
         drv = bs.Current
-        obj1(0) = drv.Row.Item("renyuan")
-        obj1(1) = drv.Row.Item("paizai")
-        obj1(2) = drv.Row.Item("riqi")
-        obj1(3) = drv.Row.Item("banci")
+        benhang(0) = drv.Row.Item("renyuan")
+        benhang(1) = drv.Row.Item("paizai")
+        benhang(2) = drv.Row.Item("riqi")
+        benhang(3) = drv.Row.Item("banci")
 
-        obj1(4) = drv.Row.Item("xuandingriqizu")
-        obj1(5) = drv.Row.Item("xuandingbancizu")
-        obj1(6) = drv.Row.Item("xuandingrenyuanzu")
-        obj1(7) = drv.Row.Item("suoshutaizhan")
-        obj1(8) = drv.Row.Item("renyuanidid")
-        obj1(9) = drv.Row.Item("riqiidid")
-        obj1(10) = drv.Row.Item("banciidid")
+        benhang(4) = drv.Row.Item("xuandingriqizu")
+        benhang(5) = drv.Row.Item("xuandingbancizu")
+        benhang(6) = drv.Row.Item("xuandingrenyuanzu")
+        benhang(7) = drv.Row.Item("suoshutaizhan")
+        benhang(8) = drv.Row.Item("renyuanidid")
+        benhang(9) = drv.Row.Item("riqiidid")
+        benhang(10) = drv.Row.Item("banciidid")
 
 
         bs.MoveNext()
 
 
         drv = bs.Current
-        obj2(0) = drv.Row.Item("renyuan")
-        obj2(1) = drv.Row.Item("paizai")
-        obj2(2) = drv.Row.Item("riqi")
-        obj2(3) = drv.Row.Item("banci")
+        linhang(0) = drv.Row.Item("renyuan")
+        linhang(1) = drv.Row.Item("paizai")
+        linhang(2) = drv.Row.Item("riqi")
+        linhang(3) = drv.Row.Item("banci")
 
-        obj2(4) = drv.Row.Item("xuandingriqizu")
-        obj2(5) = drv.Row.Item("xuandingbancizu")
-        obj2(6) = drv.Row.Item("xuandingrenyuanzu")
-        obj2(7) = drv.Row.Item("suoshutaizhan")
-        obj2(8) = drv.Row.Item("renyuanidid")
-        obj2(9) = drv.Row.Item("riqiidid")
-        obj2(10) = drv.Row.Item("banciidid")
+        linhang(4) = drv.Row.Item("xuandingriqizu")
+        linhang(5) = drv.Row.Item("xuandingbancizu")
+        linhang(6) = drv.Row.Item("xuandingrenyuanzu")
+        linhang(7) = drv.Row.Item("suoshutaizhan")
+        linhang(8) = drv.Row.Item("renyuanidid")
+        linhang(9) = drv.Row.Item("riqiidid")
+        linhang(10) = drv.Row.Item("banciidid")
 
-        drv.Row.Item("renyuan") = obj1(0)
-        drv.Row.Item("paizai") = obj1(1)
-        drv.Row.Item("riqi") = obj1(2)
-        drv.Row.Item("banci") = obj1(3)
+        drv.Row.Item("renyuan") = benhang(0)
+        drv.Row.Item("paizai") = benhang(1)
+        drv.Row.Item("riqi") = benhang(2)
+        drv.Row.Item("banci") = benhang(3)
 
-        drv.Row.Item("xuandingriqizu") = obj1(4)
-        drv.Row.Item("xuandingbancizu") = obj1(5)
-        drv.Row.Item("xuandingrenyuanzu") = obj1(6)
-        drv.Row.Item("suoshutaizhan") = obj1(7)
-        drv.Row.Item("renyuanidid") = obj1(8)
-        drv.Row.Item("riqiidid") = obj1(9)
-        drv.Row.Item("banciidid") = obj1(10)
+        drv.Row.Item("xuandingriqizu") = benhang(4)
+        drv.Row.Item("xuandingbancizu") = benhang(5)
+        drv.Row.Item("xuandingrenyuanzu") = benhang(6)
+        drv.Row.Item("suoshutaizhan") = benhang(7)
+        drv.Row.Item("renyuanidid") = benhang(8)
+        drv.Row.Item("riqiidid") = benhang(9)
+        drv.Row.Item("banciidid") = benhang(10)
 
 
         bs.MovePrevious()
 
         drv = bs.Current
-        drv.Row.Item("renyuan") = obj2(0)
-        drv.Row.Item("paizai") = obj2(1)
-        drv.Row.Item("riqi") = obj2(2)
-        drv.Row.Item("banci") = obj2(3)
+        drv.Row.Item("renyuan") = linhang(0)
+        drv.Row.Item("paizai") = linhang(1)
+        drv.Row.Item("riqi") = linhang(2)
+        drv.Row.Item("banci") = linhang(3)
 
-        drv.Row.Item("xuandingriqizu") = obj2(4)
-        drv.Row.Item("xuandingbancizu") = obj2(5)
-        drv.Row.Item("xuandingrenyuanzu") = obj2(6)
-        drv.Row.Item("suoshutaizhan") = obj2(7)
-        drv.Row.Item("renyuanidid") = obj2(8)
-        drv.Row.Item("riqiidid") = obj2(9)
-        drv.Row.Item("banciidid") = obj2(10)
+        drv.Row.Item("xuandingriqizu") = linhang(4)
+        drv.Row.Item("xuandingbancizu") = linhang(5)
+        drv.Row.Item("xuandingrenyuanzu") = linhang(6)
+        drv.Row.Item("suoshutaizhan") = linhang(7)
+        drv.Row.Item("renyuanidid") = linhang(8)
+        drv.Row.Item("riqiidid") = linhang(9)
+        drv.Row.Item("banciidid") = linhang(10)
 
         bs.EndEdit()
         bs.MoveNext()
