@@ -138,13 +138,13 @@ Public Class Formrenyuanzu
         If DataGridView1.CurrentRow Is Nothing Then
             ' Paste buffer of "0"/"1" per tick column, filled by 复制行 and read by 粘贴行. It starts as
             ' "0".
-            ReDim a(0)
-            a(0) = "0"
+            ReDim fuzhihang(0)
+            fuzhihang(0) = "0"
         Else
-            ReDim a(DataGridView1.CurrentRow.Cells.Count)
+            ReDim fuzhihang(DataGridView1.CurrentRow.Cells.Count)
             Dim i As Integer
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
-                a(i - 1) = "0"
+                fuzhihang(i - 1) = "0"
             Next
         End If
 
@@ -178,11 +178,8 @@ Public Class Formrenyuanzu
         If DataGridView1.SelectedCells.Count = 1 Then
             Exit Sub
         End If
-        Dim x As String
-        x = e.KeyValue.ToString
-        ' Key code 32 is Space and 18 is Alt. Only tick-box columns are changed, so names and
-        ' serial numbers are untouched.
-        If x = "32" Then '空格
+        ' Only tick-box columns are changed, so names and serial numbers are untouched.
+        If e.KeyValue = Keys.Space Then '空格
             '将所有选中单元格的值设为空
             Dim c As DataGridViewCell
             For Each c In DataGridView1.SelectedCells
@@ -193,7 +190,7 @@ Public Class Formrenyuanzu
             ' Clearing the current cell ends any edit in progress so the changed values show.
             DataGridView1.CurrentCell = Nothing
         End If
-        If x = "18" Then 'alt
+        If e.KeyValue = Keys.Menu Then 'alt
             '将所有选中单元格的值设为真
             Dim c As DataGridViewCell
             For Each c In DataGridView1.SelectedCells
@@ -354,7 +351,7 @@ Public Class Formrenyuanzu
             MsgBox("请先选择人员组，方法是通过人员组行的最左端选择，支持Ctrl,Shift和鼠标多选。再点击删除按钮或delete键。", vbOKOnly, "删除人员组")
             Exit Sub
         End If
-        If MsgBox("确定删除选定人员组吗？", 4, "删除人员组") = vbNo Then
+        If MsgBox("确定删除选定人员组吗？", MsgBoxStyle.YesNo, "删除人员组") = vbNo Then
             Exit Sub
         End If
         Dim row As DataGridViewRow
@@ -381,7 +378,7 @@ Public Class Formrenyuanzu
         Dim rv As DataRowView
         Dim rvcell As DataGridViewRow
         Dim rvcell2 As DataGridViewRow
-        Dim currvalue2(2), currvalue3(2) As Object
+        Dim benhang(2), linhang(2) As Object
         '如果人员组栏是空的则退出
         If zubs.Count = 0 Then
             Exit Sub
@@ -392,9 +389,9 @@ Public Class Formrenyuanzu
 
         '读取当前行的值
         rv = zubs.Current
-        currvalue2(0) = rv.Row("name")
-        currvalue2(1) = rv.Row("baohanrenyuan")
-        currvalue2(2) = rv.Row("suoshutaizhan")
+        benhang(0) = rv.Row("name")
+        benhang(1) = rv.Row("baohanrenyuan")
+        benhang(2) = rv.Row("suoshutaizhan")
         ' A move swaps names, members and suoshutaizhan but leaves each row's idid in place. The
         ' idid pair is recorded so ididsw can swap the matching references in the rules.
         ididmapindex = ididmapindex + 1
@@ -404,24 +401,24 @@ Public Class Formrenyuanzu
 
         zubs.MovePrevious()
         rv = zubs.Current
-        currvalue3(0) = rv.Row("name")
-        currvalue3(1) = rv.Row("baohanrenyuan")
-        currvalue3(2) = rv.Row("suoshutaizhan")
+        linhang(0) = rv.Row("name")
+        linhang(1) = rv.Row("baohanrenyuan")
+        linhang(2) = rv.Row("suoshutaizhan")
 
         ididmap(ididmapindex, 1) = rv.Row("idid")
 
-        '将前一行的值写入当前行    
-        rv.Row("name") = currvalue2(0)
-        rv.Row("baohanrenyuan") = currvalue2(1)
-        rv.Row("suoshutaizhan") = currvalue2(2)
+        '将当前行的值写入前一行
+        rv.Row("name") = benhang(0)
+        rv.Row("baohanrenyuan") = benhang(1)
+        rv.Row("suoshutaizhan") = benhang(2)
         ' The grid's current row follows zubs, so this is the previous row's grid row.
         rvcell2 = DataGridView1.CurrentRow
-        '将当前行的值写入前一行
+        '将前一行的值写入当前行
         zubs.MoveNext()
         rv = zubs.Current
-        rv.Row("name") = currvalue3(0)
-        rv.Row("baohanrenyuan") = currvalue3(1)
-        rv.Row("suoshutaizhan") = currvalue3(2)
+        rv.Row("name") = linhang(0)
+        rv.Row("baohanrenyuan") = linhang(1)
+        rv.Row("suoshutaizhan") = linhang(2)
         ' The tick cells are unbound and have to be swapped by hand. bs.Count is the number of
         ' tick columns.
         For rowcou = 1 To bs.Count
@@ -445,7 +442,7 @@ Public Class Formrenyuanzu
         Dim rv As DataRowView
         Dim rvcell As DataGridViewRow
         Dim rvcell2 As DataGridViewRow
-        Dim currvalue2(2), currvalue3(2) As Object
+        Dim benhang(2), linhang(2) As Object
         '如果人员组栏是空的则退出
         If zubs.Count = 0 Then
             Exit Sub
@@ -456,9 +453,9 @@ Public Class Formrenyuanzu
 
         '读取当前行的值
         rv = zubs.Current
-        currvalue2(0) = rv.Row("name")
-        currvalue2(1) = rv.Row("baohanrenyuan")
-        currvalue2(2) = rv.Row("suoshutaizhan")
+        benhang(0) = rv.Row("name")
+        benhang(1) = rv.Row("baohanrenyuan")
+        benhang(2) = rv.Row("suoshutaizhan")
         ididmapindex = ididmapindex + 1
         ididmap(ididmapindex, 0) = rv.Row("idid")
 
@@ -466,25 +463,25 @@ Public Class Formrenyuanzu
 
         zubs.MoveNext()
         rv = zubs.Current
-        currvalue3(0) = rv.Row("name")
-        currvalue3(1) = rv.Row("baohanrenyuan")
-        currvalue3(2) = rv.Row("suoshutaizhan")
+        linhang(0) = rv.Row("name")
+        linhang(1) = rv.Row("baohanrenyuan")
+        linhang(2) = rv.Row("suoshutaizhan")
 
         ididmap(ididmapindex, 1) = rv.Row("idid")
 
-        '将前一行的值写入当前行    
-        rv.Row("name") = currvalue2(0)
-        rv.Row("baohanrenyuan") = currvalue2(1)
-        rv.Row("suoshutaizhan") = currvalue2(2)
+        '将当前行的值写入后一行
+        rv.Row("name") = benhang(0)
+        rv.Row("baohanrenyuan") = benhang(1)
+        rv.Row("suoshutaizhan") = benhang(2)
 
         rvcell2 = DataGridView1.CurrentRow
 
-        '将当前行的值写入前一行
+        '将后一行的值写入当前行
         zubs.MovePrevious()
         rv = zubs.Current
-        rv.Row("name") = currvalue3(0)
-        rv.Row("baohanrenyuan") = currvalue3(1)
-        rv.Row("suoshutaizhan") = currvalue3(2)
+        rv.Row("name") = linhang(0)
+        rv.Row("baohanrenyuan") = linhang(1)
+        rv.Row("suoshutaizhan") = linhang(2)
         For rowcou = 1 To bs.Count
             chk2(rowcou - 1) = rvcell.Cells(rowcou + 1).Value
             chk3(rowcou - 1) = rvcell2.Cells(rowcou + 1).Value
@@ -582,12 +579,12 @@ Public Class Formrenyuanzu
             Dim i As Integer
             DataGridView1.EndEdit()
             ' The buffer gets Count + 1 entries, and only indices 0 to Count - 3 are used.
-            ReDim a(DataGridView1.CurrentRow.Cells.Count)
+            ReDim fuzhihang(DataGridView1.CurrentRow.Cells.Count)
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
                 If DataGridView1.CurrentRow.Cells(i + 1).Value = False Then
-                    a(i - 1) = "0"
+                    fuzhihang(i - 1) = "0"
                 Else
-                    a(i - 1) = "1"
+                    fuzhihang(i - 1) = "1"
                 End If
             Next
             DataGridView1.EndEdit()
@@ -601,7 +598,7 @@ Public Class Formrenyuanzu
             Dim i As Integer
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
                 ' "0" clears the tick and any other value sets it.
-                If a(i - 1) = "0" Then
+                If fuzhihang(i - 1) = "0" Then
                     DataGridView1.CurrentRow.Cells(i + 1).Value = False
                 Else
                     DataGridView1.CurrentRow.Cells(i + 1).Value = True

@@ -34,12 +34,11 @@ Public Class Formry_zhuce
         Dim dgvRow As DataGridViewRow
 
         If DataGridView1.SelectedRows.Count = 0 Then
-            MsgBox("请先选择人员，方法是通过人员行的最左端选择，支持Ctrl,Shift和鼠标多选。再点击删除按钮或delete键。", 0, "删除人员组")
+            MsgBox("请先选择人员，方法是通过人员行的最左端选择，支持Ctrl,Shift和鼠标多选。再点击删除按钮或delete键。", MsgBoxStyle.OkOnly, "删除人员组")
             Exit Sub
         End If
 
-        ' Style 4 shows Yes and No buttons.
-        If MsgBox("确定删除选定人员吗？", 4, "删除人员") = MsgBoxResult.No Then Exit Sub
+        If MsgBox("确定删除选定人员吗？", MsgBoxStyle.YesNo, "删除人员") = MsgBoxResult.No Then Exit Sub
 
         ' Deleting the bound row only marks the data row deleted; the database changes when
         ' Update runs on save.
