@@ -129,15 +129,15 @@ Partial Public Class Formbancizu
             bs.MoveNext()
         Next
 
-        ' a is the copy-row buffer, holding one "0" or "1" per shift column.
+        ' fuzhihang is the copy-row buffer, holding one "0" or "1" per shift column.
         If DataGridView1.CurrentRow Is Nothing Then
-            ReDim a(0)
-            a(0) = "0"
+            ReDim fuzhihang(0)
+            fuzhihang(0) = "0"
         Else
-            ReDim a(DataGridView1.CurrentRow.Cells.Count)
+            ReDim fuzhihang(DataGridView1.CurrentRow.Cells.Count)
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
 
-                a(i - 1) = "0"
+                fuzhihang(i - 1) = "0"
 
             Next
         End If
@@ -510,13 +510,13 @@ Partial Public Class Formbancizu
         Try
             Dim i As Integer
             DataGridView1.EndEdit()
-            ReDim a(DataGridView1.CurrentRow.Cells.Count)
+            ReDim fuzhihang(DataGridView1.CurrentRow.Cells.Count)
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
                 ' A cleared checkbox becomes "0" and a checked one "1", indexed from 0 by shift.
                 If DataGridView1.CurrentRow.Cells(i + 1).Value = False Then
-                    a(i - 1) = "0"
+                    fuzhihang(i - 1) = "0"
                 Else
-                    a(i - 1) = "1"
+                    fuzhihang(i - 1) = "1"
                 End If
             Next
             DataGridView1.EndEdit()
@@ -530,7 +530,7 @@ Partial Public Class Formbancizu
         Try
             For i = 1 To DataGridView1.CurrentRow.Cells.Count - 2
                 ' Any entry other than "0" checks the box.
-                If a(i - 1) = "0" Then
+                If fuzhihang(i - 1) = "0" Then
                     DataGridView1.CurrentRow.Cells(i + 1).Value = False
                 Else
                     DataGridView1.CurrentRow.Cells(i + 1).Value = True

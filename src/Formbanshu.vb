@@ -160,7 +160,7 @@ Public Class Formbanshu
             Dim str As String = "select jibenxinxi.name ,"
             ' With no shifts the select list would end in ",", and with no automatic roster saved
             ' lxbs has no colN columns, so the form returns with both grids unbound.
-            If bsbanci.Count = 0 Or getcolcount("lxbs") = 0 Then Return
+            If bsbanci.Count = 0 Or getrowcount("lxbs") = 0 Then Return
             bsbanci.MoveFirst()
 
             For i = 1 To bsbanci.Count

@@ -477,8 +477,8 @@ Partial Public Class Formpaiban
             bsriqi.MoveLast()
             row1 = bsriqi.Current
             endday = CDate(row1.Row("riqi")).ToString("yyyy-MM-dd")
-            ' When getcolcount("caogao") is 0, the grid is not rebuilt and no draft is loaded.
-            If getcolcount("caogao") = 0 Then Exit Sub
+            ' When getrowcount("caogao") is 0, the grid is not rebuilt and no draft is loaded.
+            If getrowcount("caogao") = 0 Then Exit Sub
             creat_shoudong()
             loadcaogao(startday, endday)
 
@@ -491,7 +491,7 @@ Partial Public Class Formpaiban
     Sub loadcaogao(ByVal startday As String, ByVal endday As String)
         ' A draft loads only if this count equals the number of dates, and only if the first and
         ' last rows match the range.
-        If getcolcount("caogao") <> bsriqi.Count Then
+        If getrowcount("caogao") <> bsriqi.Count Then
             MsgBox("草稿存储日期与现有日期不符,无法载入。", MsgBoxStyle.Information, "载入草稿")
             Exit Sub
         End If

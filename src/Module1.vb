@@ -100,13 +100,13 @@ Module Module1
     Sub table_press()
         Dim je As New JetEngine
         ' CompactDatabase fails if the target file already exists.
-        If My.Computer.FileSystem.FileExists((Application.StartupPath & "\temp.mdb")) Then
-            My.Computer.FileSystem.DeleteFile((Application.StartupPath & "\temp.mdb"))
+        If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.mdb") Then
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.mdb")
         End If
         je.CompactDatabase(conn.ConnectionString, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb")
         ' The original is removed only after compacting returns.
-        My.Computer.FileSystem.DeleteFile((Application.StartupPath & "\paiban.mdb"))
-        My.Computer.FileSystem.MoveFile((Application.StartupPath & "\temp.mdb"), (Application.StartupPath & "\paiban.mdb"))
+        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
+        My.Computer.FileSystem.MoveFile(Application.StartupPath & "\temp.mdb", Application.StartupPath & "\paiban.mdb")
     End Sub
     ''' <summary>
     ''' Recreates the table with an autonumber key idid and one text column. A failed drop, as when
@@ -156,9 +156,9 @@ Module Module1
         conn.Close()
     End Sub
     ''' <summary>
-    ''' Returns the number of rows, not columns, or 0 if the query fails.
+    ''' Returns the number of rows, or 0 if the query fails.
     ''' </summary>
-    Function getcolcount(ByVal tablename As String) As Integer
+    Function getrowcount(ByVal tablename As String) As Integer
         conn.Open()
         Dim comm As New OleDbCommand
         comm.Connection = conn
@@ -191,7 +191,7 @@ Module Module1
     Public e_temp As DataGridViewCellEventArgs
     Public ididmapindex As Integer
     Public value_not As Boolean
-    Public a() As Boolean
+    Public fuzhihang() As Boolean
     Public worktime() As Single
     ' zidong starts True: until a roster is built in this run, 班次数统计 shows the last automatic
     ' roster's counts that lxbs and lxbsmap keep.

@@ -17,11 +17,11 @@ Public Class Module1Tests
     End Sub
 
     <Fact>
-    Public Sub GetcolcountCountsTheRowsAndAnswersZeroForNoTable()
+    Public Sub GetrowcountCountsTheRowsAndAnswersZeroForNoTable()
         Ui.Fresh()
         sql_query("insert into jibenxinxi (name) values ('甲')")
         sql_query("insert into jibenxinxi (name) values ('乙')")
-        Assert.Equal(2, getcolcount("jibenxinxi"))
-        Assert.Equal(0, getcolcount("nosuchtable"))
+        Assert.Equal(2, getrowcount("jibenxinxi"))
+        Assert.Equal(0, getrowcount("nosuchtable"))
     End Sub
 End Class
