@@ -3,10 +3,9 @@ Partial Public Class Formpaiban
     Private Sub build_shoudong()
 
         Dim i2 As Integer
-        Dim bs_renyuan As BindingSource
-        Dim bs_banci As BindingSource
+        Dim bs_report As BindingSource
+        Dim bs_report2 As BindingSource
         Dim bshour As Single
-        Dim ischange As Boolean
         Dim cmd As New Data.OleDb.OleDbCommand
         Dim oledbb1 As New Data.OleDb.OleDbCommandBuilder
         Dim colname As String
@@ -22,12 +21,11 @@ Partial Public Class Formpaiban
         Dim col As Integer
         Dim randial As Boolean
         Dim dtdbengine As New JRO.JetEngine
-        bs_renyuan = New BindingSource
-        bs_banci = New BindingSource
+        bs_report = New BindingSource
+        bs_report2 = New BindingSource
         Dim banci As String
 
 
-        Dim sql As String = ""
 
         ReDim Module1.bs_banci(bsrenyuan.Count - 1, bsbanci.Count - 1)
 
@@ -63,12 +61,12 @@ Partial Public Class Formpaiban
 
         dataadapter2.SelectCommand.CommandText = "select * from report"
         dataadapter2.Fill(ds1, "report")
-        col = DirectCast(ds1.Tables("report"), DataTable).Columns.Count
+        col = ds1.Tables("report").Columns.Count
         ' Drops columns from index 2 to the end and keeps the first two. With 6 columns, i2 runs 1
         ' to 4 and drops indices 2 to 5. The dropped columns are rebuilt below from the current
         ' shifts.
         For i2 = 1 To col - 2
-            colname = DirectCast(ds1.Tables("report"), DataTable).Columns(i2 + 1).ColumnName
+            colname = ds1.Tables("report").Columns(i2 + 1).ColumnName
             cmd.CommandType = System.Data.CommandType.Text
             cmd.CommandText = "Alter   Table   report   drop   " + colname
             ' con is opened and closed around each statement, so it must be closed when this
@@ -92,9 +90,9 @@ Partial Public Class Formpaiban
         End Try
 
         dataadapter2.Fill(ds1, "report2")
-        col = DirectCast(ds1.Tables("report2"), DataTable).Columns.Count
+        col = ds1.Tables("report2").Columns.Count
         For i2 = 1 To col - 2
-            colname = DirectCast(ds1.Tables("report2"), DataTable).Columns(i2 + 1).ColumnName
+            colname = ds1.Tables("report2").Columns(i2 + 1).ColumnName
             cmd.CommandType = System.Data.CommandType.Text
             cmd.CommandText = "Alter   Table   report2   drop   " + colname
             con.Open()
@@ -166,8 +164,8 @@ Partial Public Class Formpaiban
 
         ' Reloads both tables after the schema change so the DataTables carry the new columns.
         ds1 = New DataSet
-        bs_renyuan = New BindingSource
-        bs_banci = New BindingSource
+        bs_report = New BindingSource
+        bs_report2 = New BindingSource
         dataadapter2.InsertCommand = Nothing
         dataadapter2.UpdateCommand = Nothing
         dataadapter2.DeleteCommand = Nothing
@@ -177,13 +175,11 @@ Partial Public Class Formpaiban
         dataadapter2.Fill(ds1, "report")
         dataadapter2.SelectCommand.CommandText = "select * from report2"
         dataadapter2.Fill(ds1, "report2")
-        bs_renyuan.DataSource = ds1
-        bs_banci.DataSource = ds1
-        bs_renyuan.DataMember = "report"
-        bs_banci.DataMember = "report2"
+        bs_report.DataSource = ds1
+        bs_report2.DataSource = ds1
+        bs_report.DataMember = "report"
+        bs_report2.DataMember = "report2"
         bsriqi.MoveFirst()
-        bsriqi.MoveFirst()
-        sql = ""
 
         Dim banciworktime() As Object = New Object(bsbanci.Count - 1) {}
 
@@ -209,7 +205,6 @@ Partial Public Class Formpaiban
         Next
         ' Per-person totals are zeroed and saved before the dates are walked, so each run counts
         ' from scratch.
-        ischange = False
         bsrenyuan.MoveFirst()
         For i2 = 1 To bsrenyuan.Count
             renyuanrow = bsrenyuan.Current
@@ -227,12 +222,12 @@ Partial Public Class Formpaiban
         ' must hold the same dates in the same order.
         For i1 = 1 To bsriqi.Count
             riqirow = bsriqi.Current
-            bs_banci.AddNew()
-            bs_renyuan.AddNew()
-            bs_renyuan.MoveLast()
-            bs_banci.MoveLast()
-            bancirow = bs_banci.Current
-            currow = bs_renyuan.Current
+            bs_report2.AddNew()
+            bs_report.AddNew()
+            bs_report.MoveLast()
+            bs_report2.MoveLast()
+            bancirow = bs_report2.Current
+            currow = bs_report.Current
             If My.Settings.riqigeshi = "日期和星期" Then
                 currow.Row.Item("riqi") = CDate(riqirow.Row.Item("riqi")).ToString("yyyy-MM-dd dddd")
                 bancirow.Row.Item("riqi") = CDate(riqirow.Row.Item("riqi")).ToString("yyyy-MM-dd dddd")
@@ -311,8 +306,8 @@ Partial Public Class Formpaiban
             bsriqi.MoveNext()
         Next
         ' Commits the rows added with AddNew so Update sees them.
-        bs_renyuan.EndEdit()
-        bs_banci.EndEdit()
+        bs_report.EndEdit()
+        bs_report2.EndEdit()
         con.Open()
 
         dataadapter2.SelectCommand.CommandText = "select * from report"

@@ -10,20 +10,20 @@ Partial Public Class Formpaiban
     ''' </summary>
     Private Sub build_shoudong_lxb3()
         Dim columnCount As Integer
-        Dim arr_obj() As Object
+        Dim banciworktime() As Object
         Dim bs_rq_banci As BindingSource
         Dim bs_rq_renyuan As BindingSource
         Dim bs1 As New BindingSource
         Dim bs2 As New BindingSource
         Dim cmod As New OleDbCommand
         Dim cmodbuilder As New OleDbCommandBuilder
-        Dim tempchar As String
+        Dim colname As String
         Dim ds As New DataSet
         Dim dr, dr_bs_rq_renyuan, dr1, dr2, dr3, dr4 As System.Data.DataRowView
-        Dim tag1, tag2 As Boolean
-        Dim JRO As New JRO.JetEngine
-        Dim temp_bs As String
-        Dim temp3() As String
+        Dim tag2 As Boolean
+        Dim jro_engine As New JRO.JetEngine
+        Dim tmapname As String
+        Dim rencheck() As String
         Dim temp As String = ""
         Dim temp1 As TimeSpan
         Dim worktime As Single
@@ -65,9 +65,9 @@ Partial Public Class Formpaiban
         ' 4 and drops indexes 2 to 5. Names come from the schema filled above, so they stay valid
         ' while columns disappear.
         For i = 1 To columnCount - 2
-            tempchar = ds.Tables("report").Columns(i + 1).ColumnName
+            colname = ds.Tables("report").Columns(i + 1).ColumnName
             cmod.CommandType = CommandType.Text
-            cmod.CommandText = "Alter   Table   report   drop   " & tempchar
+            cmod.CommandText = "Alter   Table   report   drop   " & colname
             con.Open()
             cmod.ExecuteNonQuery()
             con.Close()
@@ -89,9 +89,9 @@ Partial Public Class Formpaiban
         columnCount = ds.Tables("report2").Columns.Count
 
         For i = 1 To columnCount - 2
-            tempchar = ds.Tables("report2").Columns(i + 1).ColumnName
+            colname = ds.Tables("report2").Columns(i + 1).ColumnName
             cmod.CommandType = CommandType.Text
-            cmod.CommandText = "Alter   Table   report2   drop   " & tempchar
+            cmod.CommandText = "Alter   Table   report2   drop   " & colname
             con.Open()
             cmod.ExecuteNonQuery()
             con.Close()
@@ -119,7 +119,7 @@ Partial Public Class Formpaiban
         ' Compaction needs the connection closed, which it is at this point. Jet keeps counting
         ' dropped columns toward its per-table field limit until the file is compacted, so
         ' repeated rebuilds would otherwise run out of columns.
-        JRO.CompactDatabase(con.ConnectionString, ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb"))
+        jro_engine.CompactDatabase(con.ConnectionString, ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\temp.mdb"))
         ' The compacted copy replaces paiban.mdb under the same name, so later opens of the
         ' connection see the compacted file.
         My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\paiban.mdb")
@@ -130,15 +130,13 @@ Partial Public Class Formpaiban
         cmod.CommandType = CommandType.Text
 
         bsmap.MoveFirst()
-        tempchar = ""
         con.Open()
-        tag1 = False
         ' One ntext column per bsmap entry, named coltemp plus its idid. DataGridView1 binds to
         ' these names further down.
         For i = 1 To bsmap.Count
             dr = bsmap.Current()
-            temp_bs = "coltemp" & dr.Row("idid")
-            cmod.CommandText = "Alter   Table   report   Add   " & temp_bs & "  ntext"
+            tmapname = "coltemp" & dr.Row("idid")
+            cmod.CommandText = "Alter   Table   report   Add   " & tmapname & "  ntext"
             cmod.ExecuteNonQuery()
 
             bsmap.MoveNext()
@@ -151,8 +149,8 @@ Partial Public Class Formpaiban
         bsriqi.MoveFirst()
         For i = 1 To bsriqi.Count
             dr = bsriqi.Current()
-            temp_bs = "coltemp" & dr.Row("idid")
-            cmod.CommandText = "Alter   Table   report2   Add   " & temp_bs & "  ntext"
+            tmapname = "coltemp" & dr.Row("idid")
+            cmod.CommandText = "Alter   Table   report2   Add   " & tmapname & "  ntext"
             cmod.ExecuteNonQuery()
             bsriqi.MoveNext()
             DoEvents()
@@ -184,7 +182,7 @@ Partial Public Class Formpaiban
         bs2.DataMember = "report2"
         bsriqi.MoveFirst()
         temp = ""
-        ReDim arr_obj(bsbanci.Count - 1)
+        ReDim banciworktime(bsbanci.Count - 1)
 
 
         bsbanci.MoveFirst()
@@ -201,9 +199,9 @@ Partial Public Class Formpaiban
                 worktime = CSng(temp1.TotalHours + 24)
                 worktime = worktime - dr1.Row("qianju")
             End If
-            ' arr_obj(k) must match bsbanci position k, because totals below read it by
+            ' banciworktime(k) must match bsbanci position k, because totals below read it by
             ' bsbanci.Position.
-            arr_obj(i - 1) = worktime
+            banciworktime(i - 1) = worktime
             bsbanci.MoveNext()
         Next
 
@@ -253,9 +251,9 @@ Partial Public Class Formpaiban
                 End If
             End If
             ' Row i - 1 of DataGridView3 must be the same date as row i of bsriqi.
-            ReDim temp3(DataGridView3.Rows(i - 1).Cells.Count - 1)
+            ReDim rencheck(DataGridView3.Rows(i - 1).Cells.Count - 1)
             For Each dc As DataGridViewCell In DataGridView3.Rows(i - 1).Cells
-                temp3(dc.ColumnIndex) = dc.Value
+                rencheck(dc.ColumnIndex) = dc.Value
                 ' Column 0 is skipped. Every other column name must be coltemp plus a bsbanci
                 ' idid.
                 If dc.ColumnIndex > 0 Then
@@ -278,7 +276,7 @@ Partial Public Class Formpaiban
                         dr_bs_rq_renyuan.Row(i + 1) = dr_bs_rq_renyuan.Row(i + 1) & " " & dr1.Row("name").ToString.Trim
                         bs_map(bsrenyuan.Position, bsmap.Position) = bs_map(bsrenyuan.Position, bsmap.Position) + 1
                         bs_banci(bsrenyuan.Position, PaibanDataSet.banci.Rows.IndexOf(dr1.Row)) += 1
-                        dr3.Row("worktime") = dr3.Row("worktime") + arr_obj(bsbanci.Position)
+                        dr3.Row("worktime") = dr3.Row("worktime") + banciworktime(bsbanci.Position)
                         dr3.Row("zhibancishu") = dr3.Row("zhibancishu") + 1
                         dr3.Row("julixiangliang") = dr3.Row("julixiangliang") + dr1.Row("xinshui")
 
@@ -292,7 +290,7 @@ Partial Public Class Formpaiban
                 dr3 = bsrenyuan.Current
                 tag2 = False
                 For h = 1 To DataGridView3.Rows(i - 1).Cells.Count
-                    If temp3(h - 1) = dr3.Row("name") Then
+                    If rencheck(h - 1) = dr3.Row("name") Then
                         tag2 = True
                     End If
                 Next
@@ -346,8 +344,8 @@ Partial Public Class Formpaiban
             dr = bsmap.Current()
             ' Headers follow bsmap order, the same order used to add the columns.
             DataGridView1.Columns.Add("banci" & CStr(i), dr.Row("name"))
-            temp_bs = "coltemp" & dr.Row("idid")
-            DataGridView1.Columns("banci" & CStr(i)).DataPropertyName = temp_bs
+            tmapname = "coltemp" & dr.Row("idid")
+            DataGridView1.Columns("banci" & CStr(i)).DataPropertyName = tmapname
             bsmap.MoveNext()
             DoEvents()
         Next
