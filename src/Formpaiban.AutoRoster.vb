@@ -19,8 +19,6 @@ Partial Public Class Formpaiban
         Del1.DeleteQuery()
 
         Dim p12, margin, margin1, margin2 As String
-        Dim conflitzu(,) As Integer
-        Dim mapzhibandibiao(,) As Integer
         Dim abmaxzz As Integer
         Dim abminzz As Integer
         Dim dataadapter3 As System.Data.OleDb.OleDbDataAdapter
@@ -29,7 +27,7 @@ Partial Public Class Formpaiban
         Dim bsnew As BindingSource
         Dim bs9 As BindingSource
         Dim nncom As System.Data.OleDb.OleDbCommand
-        Dim zaiganshenmene As System.Data.OleDb.OleDbCommandBuilder
+        Dim cmdbuilder As System.Data.OleDb.OleDbCommandBuilder
         Dim name4 As String
         Dim temp0 As String
         Dim mypaichu As paibanDataSet.paichutiaojianRow
@@ -44,27 +42,21 @@ Partial Public Class Formpaiban
         Dim myview3 As System.Data.DataRowView
         Dim myview4 As System.Data.DataRowView
         Dim mymybanci As paibanDataSet.banciRow
-        Dim rad As System.Random
         Dim i2 As Integer
-        Dim weekin As Single
+        Dim zuizaokaishi As Single
         Dim mybancirenshu As Integer
-        Dim xinid As Long
         Dim mapename As String
         Dim myje As JRO.JetEngine
-        Dim maxzhibancishu As Integer
-        Dim migratecol As Boolean
-        Dim addhuancipaban As Integer()
+        Dim shengyurenshu As Integer
         Dim lxxxzhi As Integer
-        Dim huancicishu As Integer()
         Dim lxzbzhi As Integer
         Dim lxzbminzhi As Integer
         Dim ii As Integer
         Dim izzone As Boolean
 
-        Dim paibancishubsrenyuan(bsrenyuan.Count - 1) As Long
+        Dim renyuanids(bsrenyuan.Count - 1) As Long
         bsrenyuan.MoveFirst()
 
-        Dim mystring As String
         Dim myText As String
         Dim banciziduan1 As String
         Dim mytext2 As String
@@ -74,7 +66,6 @@ Partial Public Class Formpaiban
         Dim factor1 As String
         Dim factor2 As String
         Dim factor3 As String
-        Dim box As String
         Dim zbcscstr As String
         Dim p11 As String
         Dim colstyle As String
@@ -83,17 +74,16 @@ Partial Public Class Formpaiban
         Dim ts As TimeSpan
         Dim ts1 As TimeSpan
         Dim dizhishijian As Single
-        Dim dizhishijian1 As Single
+        Dim bshour As Single
         Dim chaji As TimeSpan
         Dim end6 As TimeSpan
-        Dim beizhu As String
         Dim mainbsbanci As Integer
         Dim domaybackoneday As Boolean
 
         For vd1 = 1 To bsrenyuan.Count
             mydataview = bsrenyuan.Current
 
-            paibancishubsrenyuan(vd1 - 1) = mydataview.Row.Item("idid")
+            renyuanids(vd1 - 1) = mydataview.Row.Item("idid")
 
             bsrenyuan.MoveNext()
 
@@ -103,7 +93,6 @@ Partial Public Class Formpaiban
         chaji = CDate("1973-03-04") - CDate("1973-03-03")
         end6 = CDate("1973-03-04 00:01:00") - CDate("1973-03-04 00:00:00")
 
-        xinid = -10
 
         bsriqi.MoveFirst()
         For rq = 1 To bsriqi.Count
@@ -128,8 +117,7 @@ Partial Public Class Formpaiban
                         ' Every person gets one row per date and shift they could work. Later
                         ' steps change only the status columns of these rows, and never add or
                         ' remove rows.
-                        PaibanDataSet.zhibandibiao.AddzhibandibiaoRow(mymxb.riqi, mymybanci.idid, CInt(paibancishubsrenyuan(ry - 1)), "2", "2")
-                        xinid = xinid - 1
+                        PaibanDataSet.zhibandibiao.AddzhibandibiaoRow(mymxb.riqi, mymybanci.idid, CInt(renyuanids(ry - 1)), "2", "2")
                         Application.DoEvents()
                     Next
                 Else
@@ -138,8 +126,7 @@ Partial Public Class Formpaiban
                     If mydataview.Row.Item("baohanriqi").Contains(Format(mymxb.riqi, "yyyy-MM-dd")) Then
                         bsrenyuan.MoveFirst()
                         For ry = 1 To bsrenyuan.Count
-                            PaibanDataSet.zhibandibiao.AddzhibandibiaoRow(mymxb.riqi, mymybanci.idid, CInt(paibancishubsrenyuan(ry - 1)), "2", "2")
-                            xinid = xinid - 1
+                            PaibanDataSet.zhibandibiao.AddzhibandibiaoRow(mymxb.riqi, mymybanci.idid, CInt(renyuanids(ry - 1)), "2", "2")
                             Application.DoEvents()
                         Next
                     End If
@@ -520,15 +507,8 @@ Partial Public Class Formpaiban
 
         nncom = New System.Data.OleDb.OleDbCommand
         myje = New JRO.JetEngineClass
-        rad = New Random
-        ReDim conflitzu(bsbanci.Count - 1, bsrenyuan.Count - 1)
-        ReDim mapzhibandibiao(bsmap.Count - 1, bsrenyuan.Count - 1)
-        ReDim huancicishu(bsrenyuan.Count - 1)
-        ReDim addhuancipaban(bsrenyuan.Count - 1)
-        migratecol = False
         izzone = False
         i2 = 0
-        beizhu = ""
 
         mydtnew = New System.Data.DataSet
 
@@ -538,7 +518,7 @@ Partial Public Class Formpaiban
         dataadapter2.UpdateCommand = Nothing
         dataadapter2.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dataadapter2)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dataadapter2)
         dataadapter2.Fill(mydtnew, "report")
         pd = mydtnew.Tables("report").Columns.Count
         ' Columns 0 and 1 are kept, and all later ones are dropped. The table is then rebuilt with
@@ -582,7 +562,6 @@ Partial Public Class Formpaiban
         nncom.CommandType = System.Data.CommandType.Text
 
         bsmap.MoveFirst()
-        box = ""
 
 
         For kc = 1 To bsmap.Count
@@ -618,7 +597,7 @@ Partial Public Class Formpaiban
         dataadapter2.UpdateCommand = Nothing
         dataadapter2.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dataadapter2)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dataadapter2)
         dataadapter2.Fill(mydtnew, "report")
         bsnew.DataSource = mydtnew
         bsnew.DataMember = "report"
@@ -633,7 +612,7 @@ Partial Public Class Formpaiban
         dapaiforxcelreport.UpdateCommand = Nothing
         dapaiforxcelreport.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dapaiforxcelreport)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dapaiforxcelreport)
         dapaiforxcelreport.Fill(mydtnew, "lxbs")
 
 
@@ -668,7 +647,7 @@ Partial Public Class Formpaiban
         dapaiforxcelreport.UpdateCommand = Nothing
         dapaiforxcelreport.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dapaiforxcelreport)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dapaiforxcelreport)
         dapaiforxcelreport.Fill(mydtnew, "lxts")
 
 
@@ -702,7 +681,7 @@ Partial Public Class Formpaiban
         dapaiforxcelreport.UpdateCommand = Nothing
         dapaiforxcelreport.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dapaiforxcelreport)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dapaiforxcelreport)
         dapaiforxcelreport.Fill(mydtnew, "lxbsmap")
 
 
@@ -805,7 +784,7 @@ Partial Public Class Formpaiban
         dataadapter1.UpdateCommand = Nothing
         dataadapter1.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dataadapter1)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dataadapter1)
 
         DataSettemp.Tables.Clear()
 
@@ -876,7 +855,7 @@ Partial Public Class Formpaiban
         dataadapter1.UpdateCommand = Nothing
         dataadapter1.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dataadapter1)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dataadapter1)
 
         DataSettemp.Tables.Clear()
 
@@ -951,7 +930,7 @@ Partial Public Class Formpaiban
         dataadapter1.UpdateCommand = Nothing
         dataadapter1.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dataadapter1)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dataadapter1)
 
         DataSettemp.Tables.Clear()
 
@@ -1057,7 +1036,6 @@ Partial Public Class Formpaiban
 
             mydataview.Row.Item("zbid") = ""
             mydataview.Row.Item("zbcs") = 0
-            mydataview.Row.Item("julixiangliang") = 0
 
             '在所有人员表上归零属性。
             bsrenyuan.MoveNext()
@@ -1074,7 +1052,6 @@ Partial Public Class Formpaiban
 
             mydataview = bsriqi.Current
             mymxb = mydataview.Row
-            mystring = Format(mymxb.riqi, "yyyy-MM-dd dddd")
 
 
             bsnew.AddNew()
@@ -1230,23 +1207,23 @@ Partial Public Class Formpaiban
                     ' This is the shift length in hours minus qianju, and it is added to worktime.
                     ' For example, 08:00 to 17:00 with qianju 1 gives 9 - 1 = 8.
                     ts = CDate(mymybanci.zhongzhishijian) - CDate(mymybanci.qishishijian)
-                    dizhishijian1 = CDbl(ts.TotalHours)
-                    dizhishijian1 = dizhishijian1 - mymybanci.qianju
+                    bshour = ts.TotalHours
+                    bshour = bshour - mymybanci.qianju
 
                 Else
 
                     ' When the shift ends on the next day, the clock difference is negative, and
                     ' adding 24 fixes it. For example, 20:00 to 08:00 gives -12 + 24 = 12.
                     ts = CDate(mymybanci.zhongzhishijian) - CDate(mymybanci.qishishijian)
-                    dizhishijian1 = CDbl(ts.TotalHours) + 24
-                    dizhishijian1 = dizhishijian1 - mymybanci.qianju
+                    bshour = ts.TotalHours + 24
+                    bshour = bshour - mymybanci.qianju
 
                 End If
 
                 ' This is the start hour of the shift, counted from a fixed origin. For example, a
                 ' shift starting at 20:00 on the day after the origin gives 24 + 20 = 44.
                 ts1 = CDate(Format(mymxb.riqi, "yyyy-MM-dd") + " " + mymybanci.qishishijian) - CDate("2006-09-12 00:00:00")
-                dizhishijian = CDbl(ts1.TotalHours)
+                dizhishijian = ts1.TotalHours
 
                 If mymybanci.ciri <> True Then
 
@@ -1265,7 +1242,7 @@ Partial Public Class Formpaiban
                 ' This is the end hour plus houju, which is the earliest hour this person may
                 ' start again. For example, a 20:00 to 08:00 next-day shift that started at hour
                 ' 44 ends at hour 56. With houju = 12, the person is blocked until hour 68.
-                weekin = CDbl(end6.TotalHours) + mymybanci.houju
+                zuizaokaishi = end6.TotalHours + mymybanci.houju
 
 
                 myText = "select * from zhibandibiao where zhibandibiao.riqi = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "# and zhibandibiao.banciidid = " & mymybanci.idid
@@ -1445,9 +1422,9 @@ Partial Public Class Formpaiban
                     margin2 = "(" & zbcscstr & " Or " & p11 & " Or " & zzlxbb & ")"
 
                     ' A shift with renshu 0 gets no query and no assignment on this day.
-                    maxzhibancishu = mymybanci.renshu
+                    shengyurenshu = mymybanci.renshu
 
-                    If maxzhibancishu <> 0 Then
+                    If shengyurenshu <> 0 Then
 
                         ' Each criterion is a Jet boolean, and True (-1) sorts ahead of False (0)
                         ' in ascending order. Rows matching p12 come first, then margin, then
@@ -1475,7 +1452,7 @@ Partial Public Class Formpaiban
                         ' unless ms.zongshi is set. Choosing to continue fills only the available
                         ' count. Choosing to stop exits with the rows assigned so far already
                         ' written.
-                        If bstemp.Count < maxzhibancishu Then
+                        If bstemp.Count < shengyurenshu Then
 
                             If ms.zongshi = False Then
                                 ms.msgstr = "由于设定条件矛盾，" + mymxb.riqi.ToShortDateString + "的" + mymybanci.name + "班次无法凑齐人数，是否继续？"
@@ -1500,12 +1477,12 @@ Partial Public Class Formpaiban
 
                         Else
 
-                            mybancirenshu = maxzhibancishu
+                            mybancirenshu = shengyurenshu
 
 
                         End If
 
-                        maxzhibancishu = maxzhibancishu - mybancirenshu
+                        shengyurenshu = shengyurenshu - mybancirenshu
 
 
                         ' When no candidate is left, the update is skipped, so TOP 0 never reaches
@@ -1541,7 +1518,7 @@ Partial Public Class Formpaiban
                             ' it restarts at 1. This text is appended after the ORDER BY
                             ' replacements above, so its jibenxinxi.julixiangliang is never
                             ' rewritten.
-                            dataadapter1.UpdateCommand.CommandText = dataadapter1.UpdateCommand.CommandText & "  set lxts.qbid= iif(jibenxinxi.zbid = '" & mapename & "',lxts.qbid,jibenxinxi.zbid),zhibandibiao.shifouzhiban = '1', jibenxinxi.zbcs = ( 0 -(jibenxinxi.zbid = '" & mapename & "'  )) *(jibenxinxi.zbcs + 1) + (0-(jibenxinxi.zbid <> '" & mapename & "' )) ,jibenxinxi.zbid = '" & mapename & "' ,jibenxinxi.zbmin = " & abminzz & " , jibenxinxi.zuijinzhibanshijian = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "#, jibenxinxi.lxzb1 = ((0-(jibenxinxi.lxxx1 = 0))*((jibenxinxi.lxzb1 + 1) * (0-Not(jibenxinxi.zuijinzhibanshijian = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "# )) + jibenxinxi.lxzb1 * (0-(jibenxinxi.zuijinzhibanshijian = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "# ))))+(0-(jibenxinxi.lxxx1 <> 0)),jibenxinxi.qianyibanxuhao = " & mainbsbanci & ",jibenxinxi.zhibancishu = jibenxinxi.zhibancishu + 1,jibenxinxi.worktime = jibenxinxi.worktime + " & dizhishijian1 & ",jibenxinxi.jiatingzhuzhi = " & weekin & ",jibenxinxi.id = jibenxinxi.id + 1,lxbs.col" & mymybanci.idid & " = lxbs.col" & mymybanci.idid & " + 1,lxts.col" & mymybanci.idid & " = " & mainbsbanci & ",lxbsmap.colmap" & myview4.Row("idid") & " = lxbsmap.colmap" & myview4.Row("idid") & " + 1,jibenxinxi.sex = jibenxinxi.sex + (zhibandibiao.banciidid * zhibandibiao.banciidid),jibenxinxi.lxxx1 = 0,jibenxinxi.julixiangliang = jibenxinxi.julixiangliang + " & mymybanci.xinshui & " "
+                            dataadapter1.UpdateCommand.CommandText = dataadapter1.UpdateCommand.CommandText & "  set lxts.qbid= iif(jibenxinxi.zbid = '" & mapename & "',lxts.qbid,jibenxinxi.zbid),zhibandibiao.shifouzhiban = '1', jibenxinxi.zbcs = ( 0 -(jibenxinxi.zbid = '" & mapename & "'  )) *(jibenxinxi.zbcs + 1) + (0-(jibenxinxi.zbid <> '" & mapename & "' )) ,jibenxinxi.zbid = '" & mapename & "' ,jibenxinxi.zbmin = " & abminzz & " , jibenxinxi.zuijinzhibanshijian = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "#, jibenxinxi.lxzb1 = ((0-(jibenxinxi.lxxx1 = 0))*((jibenxinxi.lxzb1 + 1) * (0-Not(jibenxinxi.zuijinzhibanshijian = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "# )) + jibenxinxi.lxzb1 * (0-(jibenxinxi.zuijinzhibanshijian = #" & Format(mymxb.riqi, "yyyy-MM-dd") & "# ))))+(0-(jibenxinxi.lxxx1 <> 0)),jibenxinxi.qianyibanxuhao = " & mainbsbanci & ",jibenxinxi.zhibancishu = jibenxinxi.zhibancishu + 1,jibenxinxi.worktime = jibenxinxi.worktime + " & bshour & ",jibenxinxi.jiatingzhuzhi = " & zuizaokaishi & ",jibenxinxi.id = jibenxinxi.id + 1,lxbs.col" & mymybanci.idid & " = lxbs.col" & mymybanci.idid & " + 1,lxts.col" & mymybanci.idid & " = " & mainbsbanci & ",lxbsmap.colmap" & myview4.Row("idid") & " = lxbsmap.colmap" & myview4.Row("idid") & " + 1,jibenxinxi.sex = jibenxinxi.sex + (zhibandibiao.banciidid * zhibandibiao.banciidid),jibenxinxi.lxxx1 = 0,jibenxinxi.julixiangliang = jibenxinxi.julixiangliang + " & mymybanci.xinshui & " "
 
 
                             con.Open()
@@ -1575,7 +1552,6 @@ Partial Public Class Formpaiban
                 bs9.DataMember = "zhibandibiao"
 
                 bs9.MoveFirst()
-                box = ""
 
                 For s11 = 1 To bs9.Count
                     myview3 = bs9.Current
@@ -1608,7 +1584,7 @@ Partial Public Class Formpaiban
                     bs9.MoveNext()
                     i2 = i2 + 1
                 Next
-                i2 = i2 + maxzhibancishu
+                i2 = i2 + shengyurenshu
 
                 bsbanci.MoveNext()
 
@@ -1665,7 +1641,7 @@ Partial Public Class Formpaiban
         dataadapter2.UpdateCommand = Nothing
         dataadapter2.DeleteCommand = Nothing
 
-        zaiganshenmene = New System.Data.OleDb.OleDbCommandBuilder(dataadapter2)
+        cmdbuilder = New System.Data.OleDb.OleDbCommandBuilder(dataadapter2)
 
         bsnew.EndEdit()
 
