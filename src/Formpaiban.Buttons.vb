@@ -3,7 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class Formpaiban
 
     Private Sub lxb3()
-        Dim adapter2 As OleDbDataAdapter
         Dim cmd2 As New OleDbCommand
         Dim cmd3 As New OleDbCommand
         Dim adapter1 As OleDbDataAdapter
@@ -15,16 +14,12 @@ Partial Public Class Formpaiban
         Dim i2 As Integer
         Dim i3 As Integer
         Dim engine As New JRO.JetEngine
-        Dim ds1 As DataSet
         Dim bs As BindingSource
-        Dim bs2 As BindingSource
         Dim adap As OleDbDataAdapter
         ds = New DataSet
         Dim zc As DataRowView
         Dim ds_temp As DataSet
         Dim bs_temp As BindingSource
-        Dim c As Integer
-        Dim i As Integer
         adapter1 = New OleDbDataAdapter
         adapter1.InsertCommand = Nothing
         adapter1.UpdateCommand = Nothing
@@ -182,7 +177,6 @@ Partial Public Class Formpaiban
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        Dim i As Integer
         Label1.Text = "正在初始化排班任务，请稍等。"
 
         Button8.Enabled = False
@@ -317,9 +311,6 @@ Partial Public Class Formpaiban
         Dim s As String
         Dim i1 As Integer
         Dim i2 As Integer
-        Dim i3 As Integer
-        Dim s1 As String
-        Dim i As Integer
         bdr = New OleDbCommandBuilder
         ds = New DataSet
         cmd = New OleDbCommand
@@ -363,7 +354,6 @@ Partial Public Class Formpaiban
         cmd.Connection = con
         cmd.CommandType = CommandType.Text
         bsmap.MoveFirst()
-        s1 = ""
         For i1 = 1 To bsmap.Count
             sdr = bsmap.Current
             s = "coltemp" & sdr.Row("idid")
@@ -432,11 +422,8 @@ Partial Public Class Formpaiban
     Private Sub creat_shoudong()
 
         Dim engine As New JRO.JetEngine
-        Dim bdr As OleDbCommandBuilder
         Dim ds As DataSet
         Dim cmd As OleDbCommand
-        Dim bs As BindingSource
-        Dim bs1 As BindingSource
         Dim adap As OleDbDataAdapter
         Dim bs2 As BindingSource
         Dim ds_map As DataSet
@@ -446,17 +433,12 @@ Partial Public Class Formpaiban
         Dim mds As Integer
         Dim s As String
         Dim i1 As Integer
-        Dim i2 As Integer
-        Dim i3 As Integer
         Dim i4 As Integer
         Dim date1 As Date
         Dim dayOfWeekValue As DayOfWeek
-        Dim i As Integer
         Dim dgc As DataGridViewCell
-        bdr = New OleDbCommandBuilder
         ds = New DataSet
         cmd = New OleDbCommand
-        bs = New BindingSource
         ds_map = New DataSet
         adap = New OleDbDataAdapter
         bs2 = New BindingSource

@@ -10,13 +10,11 @@ Partial Public Class Formpaiban
         Dim combui As New OleDbCommandBuilder
         Dim paibanda As New DataSet
         Dim row11, row22, row33, row44, row5, row6 As DataRowView
-        Dim addcol As Boolean
         Dim jro_engine As New JRO.JetEngine
         bs1 = New BindingSource
         bs2 = New BindingSource
-        Dim j As Integer, k As Integer
+        Dim j As Integer
         Dim endday, startday As String
-        Dim tiaojian As String = ""
 
         dataadapter2.InsertCommand = Nothing
         dataadapter2.UpdateCommand = Nothing
@@ -100,7 +98,6 @@ Partial Public Class Formpaiban
         comm.ExecuteNonQuery()
         con.Close()
         comm.Parameters.Clear()
-        tiaojian = "riqi <=  '" & endday & "' and riqi >= '" & startday & "'"
 
         ' CompactDatabase will not write over an existing file, so any earlier temp.mdb is removed
         ' first.
@@ -122,7 +119,6 @@ Partial Public Class Formpaiban
 
         ' One open connection serves every ALTER below and is closed after the 休息 column is added.
         con.Open()
-        addcol = False
         ' Adds one ntext column per bsmap row, named coltemp plus idid. The same names are read
         ' back from report in the fill loop.
         For j = 1 To bsmap.Count
@@ -364,10 +360,7 @@ Partial Public Class Formpaiban
         Try
             Dim comm As New OleDbCommand
             comm.Connection = conn
-            Dim col_count As Integer
-            col_count = 0
             table_rebulid("caogao", "riqi")
-            Dim num_renshu As Integer
 
             bsbanci.MoveFirst()
 

@@ -7,7 +7,6 @@ Partial Public Class Formpaiban
         Dim dataadtemp As New OleDb.OleDbDataAdapter
         Dim countbanci As Integer
         Dim bsrenyuantemp As New BindingSource
-        Dim comtemp2 As New OleDb.OleDbCommand
         Dim strtemp As String
         Dim ds As DataSet
         Dim ds2 As DataSet
@@ -169,7 +168,7 @@ Partial Public Class Formpaiban
         ' Nothing is written to report until every date is filled. All new rows are saved in this
         ' one call.
         dataadapter2.Update(ds, "report")
-        DataGridView1.DataSource = (ds)
+        DataGridView1.DataSource = ds
         DataGridView1.DataMember = "report"
         DataGridView1.Columns.Clear()
         DataGridView1.Columns.Add("riqi", "日期")
@@ -197,7 +196,6 @@ baocuo:
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim comtemp As New OleDb.OleDbCommand
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
@@ -359,7 +357,7 @@ baocuo:
         bsriqitemp.EndEdit()
         bsrenyuan.EndEdit()
         da.Update(ds, "report2")
-        DataGridView2.DataSource = (ds)
+        DataGridView2.DataSource = ds
         DataGridView2.DataMember = "report2"
 
         DataGridView2.Columns.Clear()

@@ -8,7 +8,6 @@ Partial Public Class Formpaiban
 
 
     Private Sub Formpaiban_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim com As New OleDb.OleDbCommand
         Del1.DeleteQuery()
         save_caogao()
     End Sub
@@ -16,7 +15,6 @@ Partial Public Class Formpaiban
 
     Private Sub Formpaiban_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim drv As DataRowView
-        Dim columnnum As Integer
         Dim aa As Integer
         Me.BancimapTableAdapter.Fill(Me.PaibanDataSet.bancimap)
         Me.PaichutiaojianTableAdapter.Fill(Me.PaibanDataSet.paichutiaojian)
@@ -34,10 +32,9 @@ Partial Public Class Formpaiban
         ComboBox1.Items.Clear()
         ' The empty first entry lets the picker be left blank.
         ComboBox1.Items.Add("")
-        columnnum = 1
         ' This walks the binding source by Current and MoveNext, so aa only counts rows. An empty
         ' source adds nothing after the blank entry.
-        For aa = columnnum To bsrenyuan.Count
+        For aa = 1 To bsrenyuan.Count
             drv = CType(bsrenyuan.Current, DataRowView)
 
             ComboBox1.Items.Add(drv.Row.Item("name"))
@@ -47,10 +44,9 @@ Partial Public Class Formpaiban
         ' The picker is hosted inside DataGridView3's own controls.
         DataGridView3.Controls.Add(ComboBox1)
 
-        Dim com As New OleDb.OleDbCommand
         DataGridView1.Visible = False
         DataGridView2.Visible = False
-        ProgressBar1.Visible = 0
+        ProgressBar1.Visible = False
         con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\paiban.mdb"
         ' Temporary records are cleared at load and again on closing.
         Del1.DeleteQuery()
