@@ -28,8 +28,8 @@ Partial Public Class Formpaiban
         Dim bs9 As BindingSource
         Dim nncom As System.Data.OleDb.OleDbCommand
         Dim cmdbuilder As System.Data.OleDb.OleDbCommandBuilder
-        Dim name4 As String
-        Dim temp0 As String
+        Dim colname As String
+        Dim setlist As String
         Dim mypaichu As paibanDataSet.paichutiaojianRow
         Dim dapaiforxcelreport As System.Data.OleDb.OleDbDataAdapter
         Dim mydtnew As System.Data.DataSet
@@ -58,7 +58,7 @@ Partial Public Class Formpaiban
         bsrenyuan.MoveFirst()
 
         Dim myText As String
-        Dim banciziduan1 As String
+        Dim selectfrom As String
         Dim mytext2 As String
         Dim condition1 As String
         Dim condition2 As String
@@ -68,7 +68,7 @@ Partial Public Class Formpaiban
         Dim factor3 As String
         Dim zbcscstr As String
         Dim p11 As String
-        Dim colstyle As String
+        Dim tmapname As String
         Dim zzlxbb As String
         Dim myText1 As String
         Dim ts As TimeSpan
@@ -164,7 +164,7 @@ Partial Public Class Formpaiban
             If (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And Not (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And Not (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
 
 
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,riqileixing,riqizu,banci,bancizu"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,riqileixing,riqizu,banci,bancizu"
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
 
@@ -198,7 +198,7 @@ Partial Public Class Formpaiban
             If Not (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And Not (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And Not (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
 
 
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,riqizu,banci,bancizu"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,riqizu,banci,bancizu"
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
                 condition1 = "   instr(renyuanzu.baohanrenyuan , '@' & jibenxinxi.idid & '@')"
@@ -223,7 +223,7 @@ Partial Public Class Formpaiban
 
             If (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And Not (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
 
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,riqileixing,banci,bancizu"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,riqileixing,banci,bancizu"
 
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
@@ -260,7 +260,7 @@ Partial Public Class Formpaiban
 
             If Not (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And Not (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
 
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,banci,bancizu"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,banci,bancizu"
 
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
@@ -288,7 +288,7 @@ Partial Public Class Formpaiban
             If (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And Not (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
 
 
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,riqileixing,riqizu,banci"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,riqileixing,riqizu,banci"
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
 
@@ -324,7 +324,7 @@ Partial Public Class Formpaiban
             If Not (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And Not (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
 
 
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,riqizu,banci"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,riqizu,banci"
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
 
@@ -353,7 +353,7 @@ Partial Public Class Formpaiban
 
 
             If (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,riqileixing,banci"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,riqileixing,banci"
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
                 condition1 = " 1 = 1 "
@@ -389,7 +389,7 @@ Partial Public Class Formpaiban
             End If
 
             If Not (mypaichu.renyuan = "@所有人员@" Or mypaichu.xuandingrenyuanzu = False) And (mypaichu.riqi = "@所有日期@" Or mypaichu.xuandingriqizu = False) And (mypaichu.banci = "@所有班次@" Or mypaichu.xuandingbancizu = False) Then
-                banciziduan1 = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,banci"
+                selectfrom = "select * from zhibandibiao,jibenxinxi,renyuanzu,riqileixing,banci"
                 mytext2 = "   where zhibandibiao.xingmingidid = jibenxinxi.idid and zhibandibiao.banciidid = banci.idid and zhibandibiao.riqi = riqileixing.riqi "
 
                 condition1 = "   instr(renyuanzu.baohanrenyuan , '@' & jibenxinxi.idid & '@')"
@@ -415,7 +415,7 @@ Partial Public Class Formpaiban
 
 
             '修改条件，让他更新到数据库吧。
-            myText = banciziduan1 + mytext2 + "  and   " + condition1 + "  and   " + condition2 + "  and   " + condition3 + "  and   " + factor1 + "  and   " + factor2 + "  and   " + factor3
+            myText = selectfrom + mytext2 + "  and   " + condition1 + "  and   " + condition2 + "  and   " + condition3 + "  and   " + factor1 + "  and   " + factor2 + "  and   " + factor3
             dataadapter1.SelectCommand.CommandText = myText
             dataadapter1.SelectCommand.Connection = con
 
@@ -524,11 +524,11 @@ Partial Public Class Formpaiban
         ' Columns 0 and 1 are kept, and all later ones are dropped. The table is then rebuilt with
         ' one column per current shift or map.
         For pdd = 1 To pd - 2
-            name4 = mydtnew.Tables("report").Columns(pdd + 1).ColumnName
+            colname = mydtnew.Tables("report").Columns(pdd + 1).ColumnName
 
             nncom.Connection = con
             nncom.CommandType = System.Data.CommandType.Text
-            nncom.CommandText = "Alter   Table   report   drop   " & name4
+            nncom.CommandText = "Alter   Table   report   drop   " & colname
             con.Open()
             nncom.ExecuteNonQuery()
             con.Close()
@@ -566,9 +566,9 @@ Partial Public Class Formpaiban
 
         For kc = 1 To bsmap.Count
             mydataview = bsmap.Current
-            colstyle = "coltemp" & mydataview.Row("idid")
+            tmapname = "coltemp" & mydataview.Row("idid")
 
-            nncom.CommandText = "Alter   Table   report   Add   " & colstyle & "  ntext"
+            nncom.CommandText = "Alter   Table   report   Add   " & tmapname & "  ntext"
 
             con.Open()
             nncom.ExecuteNonQuery()
@@ -618,11 +618,11 @@ Partial Public Class Formpaiban
 
         pd = mydtnew.Tables("lxbs").Columns.Count
         For pdd = 1 To pd - 2
-            name4 = mydtnew.Tables("lxbs").Columns(pdd + 1).ColumnName
+            colname = mydtnew.Tables("lxbs").Columns(pdd + 1).ColumnName
 
             nncom.Connection = con
             nncom.CommandType = System.Data.CommandType.Text
-            nncom.CommandText = "Alter   Table   lxbs   drop   " & name4
+            nncom.CommandText = "Alter   Table   lxbs   drop   " & colname
             con.Open()
             nncom.ExecuteNonQuery()
             con.Close()
@@ -653,11 +653,11 @@ Partial Public Class Formpaiban
 
         pd = mydtnew.Tables("lxts").Columns.Count
         For pdd = 1 To pd - 2
-            name4 = mydtnew.Tables("lxts").Columns(pdd + 1).ColumnName
+            colname = mydtnew.Tables("lxts").Columns(pdd + 1).ColumnName
 
             nncom.Connection = con
             nncom.CommandType = System.Data.CommandType.Text
-            nncom.CommandText = "Alter   Table   lxts   drop   " & name4
+            nncom.CommandText = "Alter   Table   lxts   drop   " & colname
             con.Open()
             nncom.ExecuteNonQuery()
             con.Close()
@@ -686,14 +686,14 @@ Partial Public Class Formpaiban
 
 
         pd = mydtnew.Tables("lxbsmap").Columns.Count
-        temp0 = ""
+        setlist = ""
 
         For pdd = 1 To pd - 2
-            name4 = mydtnew.Tables("lxbsmap").Columns(pdd + 1).ColumnName
+            colname = mydtnew.Tables("lxbsmap").Columns(pdd + 1).ColumnName
 
             nncom.Connection = con
             nncom.CommandType = System.Data.CommandType.Text
-            nncom.CommandText = "Alter   Table   lxbsmap   drop   " & name4
+            nncom.CommandText = "Alter   Table   lxbsmap   drop   " & colname
             con.Open()
             nncom.ExecuteNonQuery()
             con.Close()
@@ -817,7 +817,7 @@ Partial Public Class Formpaiban
         dataadapter1.Update(DataSettemp, "123")
 
         '---------------------------------------------------------------------------------------
-        temp0 = ""
+        setlist = ""
 
         ' This builds "col3 = 0, col7 = 0 " for shift ids 3 and 7, with no comma after the last
         ' term.
@@ -825,10 +825,10 @@ Partial Public Class Formpaiban
         For mmb = 1 To bsbanci.Count
             myview2 = bsbanci.Current
             If mmb = bsbanci.Count Then
-                temp0 = temp0 & "col" & myview2.Row.Item("idid") & " = 0 "
+                setlist = setlist & "col" & myview2.Row.Item("idid") & " = 0 "
 
             Else
-                temp0 = temp0 & "col" & myview2.Row.Item("idid") & " = 0, "
+                setlist = setlist & "col" & myview2.Row.Item("idid") & " = 0, "
             End If
 
             bsbanci.MoveNext()
@@ -838,7 +838,7 @@ Partial Public Class Formpaiban
         dataadapter1.UpdateCommand = New System.Data.OleDb.OleDbCommand
         dataadapter1.UpdateCommand.CommandType = System.Data.CommandType.Text
         dataadapter1.UpdateCommand.Connection = con
-        dataadapter1.UpdateCommand.CommandText = "update lxbs set " & temp0
+        dataadapter1.UpdateCommand.CommandText = "update lxbs set " & setlist
         '正在设置lxbs各列的量。为0.
         con.Open()
         dataadapter1.UpdateCommand.ExecuteNonQuery()
@@ -889,16 +889,16 @@ Partial Public Class Formpaiban
 
 
         '-----------------------------------------------------------------------------------------
-        temp0 = ""
+        setlist = ""
 
         bsbanci.MoveFirst()
         For mmb = 1 To bsbanci.Count
             myview2 = bsbanci.Current
             If mmb = bsbanci.Count Then
-                temp0 = temp0 & "col" & myview2.Row.Item("idid") & " = 0 "
+                setlist = setlist & "col" & myview2.Row.Item("idid") & " = 0 "
 
             Else
-                temp0 = temp0 & "col" & myview2.Row.Item("idid") & " = 0, "
+                setlist = setlist & "col" & myview2.Row.Item("idid") & " = 0, "
             End If
 
             bsbanci.MoveNext()
@@ -908,7 +908,7 @@ Partial Public Class Formpaiban
         dataadapter1.UpdateCommand = New System.Data.OleDb.OleDbCommand
         dataadapter1.UpdateCommand.CommandType = System.Data.CommandType.Text
         dataadapter1.UpdateCommand.Connection = con
-        dataadapter1.UpdateCommand.CommandText = "update lxts set " & temp0
+        dataadapter1.UpdateCommand.CommandText = "update lxts set " & setlist
         con.Open()
         dataadapter1.UpdateCommand.ExecuteNonQuery()
         con.Close()
@@ -964,16 +964,16 @@ Partial Public Class Formpaiban
         dataadapter1.Update(DataSettemp, "123")
 
         '-----------------------------------------------------------------------------------------
-        temp0 = ""
+        setlist = ""
 
         bsmap.MoveFirst()
         For mmb = 1 To bsmap.Count
             myview2 = bsmap.Current
             If mmb = bsmap.Count Then
-                temp0 = temp0 & "colmap" & myview2.Row.Item("idid") & " = 0 "
+                setlist = setlist & "colmap" & myview2.Row.Item("idid") & " = 0 "
 
             Else
-                temp0 = temp0 & "colmap" & myview2.Row.Item("idid") & " = 0, "
+                setlist = setlist & "colmap" & myview2.Row.Item("idid") & " = 0, "
 
             End If
 
@@ -984,7 +984,7 @@ Partial Public Class Formpaiban
         dataadapter1.UpdateCommand = New System.Data.OleDb.OleDbCommand
         dataadapter1.UpdateCommand.CommandType = System.Data.CommandType.Text
         dataadapter1.UpdateCommand.Connection = con
-        dataadapter1.UpdateCommand.CommandText = "update lxbsmap set " & temp0
+        dataadapter1.UpdateCommand.CommandText = "update lxbsmap set " & setlist
         con.Open()
 
         Try
@@ -1560,9 +1560,9 @@ Partial Public Class Formpaiban
                     ' With several joined tables sharing the idid and name columns, Jet prefixes
                     ' the duplicate column names with their table, hence "bancimap.idid" and
                     ' "jibenxinxi.name".
-                    colstyle = "coltemp" & myview3.Row("bancimap.idid")
+                    tmapname = "coltemp" & myview3.Row("bancimap.idid")
 
-                    myview1.Row.Item(colstyle) = myview1.Row.Item(colstyle) & "  " & myview3.Row("jibenxinxi.name")
+                    myview1.Row.Item(tmapname) = myview1.Row.Item(tmapname) & "  " & myview3.Row("jibenxinxi.name")
 
                     Try
                         ' Cells painted DimGray are skipped, so names land only in open slots. An
@@ -1660,10 +1660,10 @@ Partial Public Class Formpaiban
 
             DataGridView1.Columns.Add("banci" + CStr(ui), mydataview.Row("name"))
 
-            colstyle = "coltemp" & mydataview.Row("idid")
+            tmapname = "coltemp" & mydataview.Row("idid")
 
 
-            DataGridView1.Columns("banci" + CStr(ui)).DataPropertyName = colstyle
+            DataGridView1.Columns("banci" + CStr(ui)).DataPropertyName = tmapname
 
             bsmap.MoveNext()
 
