@@ -31,7 +31,7 @@ Public Class Formbanshu
             ' bsreport7 are never bound here.
             Dim bsreport6 As New BindingSource
             Dim bsreport7 As New BindingSource
-            Dim dataset As New DataSet
+            Dim dataset As DataSet
             table_rebulid("report6", "人员")
             table_rebulid("report7", "人员")
             cmd.Connection = con
