@@ -61,8 +61,8 @@ Public Class Formbanci
 
 
             ' When mapping is off, every shift gets its own map row with the same name and
-            ' unlimited bounds. The idid copied here is the new row's temporary one; the pass after
-            ' the map is saved and refilled sets the database's idid, as in Button1_Click.
+            ' unlimited bounds. The pass after the map is saved and refilled links each shift to
+            ' its map row's idid, as in Button1_Click.
             BanciBindingSource.MoveFirst()
             For i As Integer = 1 To BanciBindingSource.Count
                 dr = BanciBindingSource.Current
@@ -70,7 +70,6 @@ Public Class Formbanci
                 bsmap.MoveLast()
                 p = bsmap.Current
                 p.Row.Item("name") = dr.Row.Item("name")
-                dr.Row.Item("bancimapid") = p.Row.Item("idid")
                 dr.Row.Item("bancimapname") = p.Row.Item("name")
                 p.Row.Item("tbzx") = "没有限定"
                 p.Row.Item("tbzd") = "没有限定"
